@@ -101,7 +101,7 @@ Inherits System.ServiceProcess.ServiceBase
             If tCheck Is Nothing Then
                 ' The field keeps the timer referenced so it is not collected. First run after 10
                 ' ms, then every ServiceTimerInterval minutes, e.g. 5 gives 300000 ms.
-                Me.tCheck = New System.Threading.Timer(AddressOf UploadFileToSharePoint, Nothing, 10, ConSettings.ServiceTimerInterval * 60000)
+                Me.tCheck = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf tCheck_Tick), Nothing, 10, ConSettings.ServiceTimerInterval * 60000)
 
             End If
         Catch ex As Exception

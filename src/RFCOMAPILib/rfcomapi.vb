@@ -49,6 +49,31 @@ Public Interface Group
 End Interface
 
 ' Member of RFCOMAPILib
+' The fax server's interface GUID is not known here; the one below was chosen for this file and
+' need not match the fax server's type library.
+<System.Runtime.InteropServices.ComImport()> _
+<System.Runtime.InteropServices.GuidAttribute("5E3A1C52-7B0D-4F8A-9C61-2D4B8E7F0A13")> _
+<System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsDual)> _
+Public Interface FaxServer
+    <System.Runtime.InteropServices.DispId(1)> _
+    Property ServerName() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+    <System.Runtime.InteropServices.DispId(2)> _
+    Property Protocol() As RFCOMAPILib.CommunicationProtocolType
+    <System.Runtime.InteropServices.DispId(3)> _
+    Property AuthorizationUserID() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+    <System.Runtime.InteropServices.DispId(4)> _
+    Property AuthorizationUserPassword() As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> String
+    <System.Runtime.InteropServices.DispId(5)> _
+    Property UseNTAuthentication() As RFCOMAPILib.BoolType
+    <System.Runtime.InteropServices.DispId(6)> _
+    Sub OpenServer()
+    <System.Runtime.InteropServices.DispId(7)> _
+    Sub CloseServer()
+    <System.Runtime.InteropServices.DispId(8)> _
+    Function Item(ByVal ObjectType As RFCOMAPILib.CreateObjectType) As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> Object
+End Interface
+
+' Member of RFCOMAPILib
 <System.Runtime.InteropServices.TypeIdentifier("fd0fbd6b-7484-4e50-b95a-ac5e3a5affae", "RFCOMAPILib.CreateObjectType")> _
 Public Enum CreateObjectType
     coAttachment = 0
