@@ -31,7 +31,7 @@ Public Class Status
         _Faxes = New EntitySet(Of Fax)(AddressOf attach_Faxes, AddressOf detach_Faxes)
     End Sub
 
-    <Column(Storage:="_Status", DbType:="NVarChar(500)")> _
+    <Column(Storage:="_Status", Name:="Status", DbType:="NVarChar(500)")> _
     Public Property am() As String
         Get
             Return Me._Status
