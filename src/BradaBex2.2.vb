@@ -231,13 +231,13 @@ Partial Public Class BradaBex2
                                                 newco.LevelID = drow("LevelID")
                                                 ' For example, a Price of 1.60 at Commission 10
                                                 ' gives 0.16.
-                                                newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         Else
@@ -253,14 +253,14 @@ Partial Public Class BradaBex2
                                                 newco.LevelID = drow("LevelID")
                                                 ' Here the unit is MinsIn. For example, 2 minutes at
                                                 ' 0.50 gives 1.00.
-                                                newco.Commission = Math.Round((MinsIn * drow("Commission")), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * drow("Commission")), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
 
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((MinsIn * drow("SubCommission")), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * drow("SubCommission")), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
 
                                             End If
@@ -294,13 +294,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         Else
@@ -316,13 +316,13 @@ Partial Public Class BradaBex2
                                                 newco.LevelID = drow("LevelID")
                                                 ' The amount basis for this per-page product is the
                                                 ' record's Minutes value, not its page count.
-                                                newco.Commission = Math.Round((newFax.Minutes * drow("Commission")), 2)
+                                                newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((newFax.Minutes * drow("SubCommission")), 2)
+                                                newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         End If
@@ -362,13 +362,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         Else
@@ -384,13 +384,13 @@ Partial Public Class BradaBex2
                                                 newco.LevelID = drow("LevelID")
                                                 ' A per-minute rate is prorated per second. For
                                                 ' example, 90 s at 1.20 gives 1.80.
-                                                newco.Commission = Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         End If
@@ -431,13 +431,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         Else
@@ -451,13 +451,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((MinsIn * (drow("Commission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((MinsIn * (drow("SubCommission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         End If
@@ -496,13 +496,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         Else
@@ -516,13 +516,13 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((MinsIn * (drow("Commission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = Math.Round((MinsIn * (drow("SubCommission") / 60)), 2)
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 60)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         End If
@@ -636,13 +636,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 Else
@@ -656,13 +656,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 End If
@@ -699,13 +699,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 Else
@@ -719,13 +719,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Minutes * drow("Commission")), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Minutes * drow("SubCommission")), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 End If
@@ -759,13 +759,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("Commission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2)
+                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 Else
@@ -779,13 +779,13 @@ Partial Public Class BradaBex2
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Minutes * drow("Commission")), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     Else
                                         Dim newco As New FaxCommission
                                         newco.FaxID = newFax.FID
                                         newco.LevelID = drow("LevelID")
-                                        newco.Commission = Math.Round((newFax.Minutes * drow("SubCommission")), 2)
+                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
                                         dc.FaxCommissions.InsertOnSubmit(newco)
                                     End If
                                 End If
