@@ -91,12 +91,29 @@ Public Module Db
         Exec("INSERT INTO Product (ID, Name, ProductTypeID, Value, Revenue, CommissionTypeID) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", id, "Product " & id, productType, value, revenue, commissionType)
     End Sub
 
-    ''' <summary>An unrated fax of company 10 and user joe; returns its FID.</summary>
-    Public Function Fax(ByVal toNumber As String, ByVal seconds As Long, ByVal pages As Integer, Optional ByVal received As Boolean = False, Optional ByVal statusID As Long = 16, Optional ByVal sent As Date = Nothing) As Long
-        If sent = Nothing Then sent = New Date(2026, 12, 10, 9, 30, 0)
+    ''' <summary>An unrated fax, by default a sent one of company 10 and user joe this month; returns its FID.</summary>
+    Public Function Fax(ByVal toNumber As String, ByVal seconds As Long, ByVal pages As Integer, Optional ByVal received As Boolean = False, Optional ByVal statusID As Long = 16,
+                        Optional ByVal day As Integer = 1, Optional ByVal companyTypeID As Integer = 1, Optional ByVal groupCode As String = "ACME",
+                        Optional ByVal user As String = "joe", Optional ByVal companyID As Long = 10) As Long
+        Dim sent As New Date(Now.Year, Now.Month, day, 9, 30, 0)
         Exec("INSERT INTO Fax (Username, FromNumber, ToNumber, StatusID, Pages, Minutes, DateSent, Coversheet, CompanyID, Received, LevelID, Seconds, CompanyTypeID, GroupCode, Rated) " &
-             "VALUES ('joe', '+27 21 555 1234', @p0, @p1, @p2, @p3, @p4, 0, 10, @p5, 2, @p6, 1, 'ACME', 0)", toNumber, statusID, pages, CInt(Math.Ceiling(seconds / 60)), sent, received, seconds)
+             "VALUES (@p7, '+27 21 555 1234', @p0, @p1, @p2, @p3, @p4, 0, @p8, @p5, 2, @p6, @p9, @p10, 0)",
+             toNumber, statusID, pages, CInt(Math.Ceiling(seconds / 60)), sent, received, seconds, user, companyID, companyTypeID, groupCode)
         Return CLng(Scalar("SELECT MAX(FID) FROM Fax"))
+    End Function
+
+    Public Function Money(ByVal fid As Long, ByVal column As String) As Decimal
+        Return CDec(FaxValue(fid, column))
+    End Function
+
+    ''' <summary>The event log messages written after the first count entries.</summary>
+    Public Function EventsAfter(ByVal count As Integer) As List(Of String)
+        Dim log As New EventLog("Application")
+        Return log.Entries.Cast(Of EventLogEntry)().Skip(count).Select(Function(e) e.Message).ToList()
+    End Function
+
+    Public Function EventCount() As Integer
+        Return New EventLog("Application").Entries.Count
     End Function
 
     Public Function FaxValue(ByVal fid As Long, ByVal column As String) As Object
