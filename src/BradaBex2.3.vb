@@ -13,12 +13,13 @@ Partial Public Class BradaBex2
 
     ''' <summary>
     ''' Rounds a positive fraction up to the next whole number, e.g. 2.3 gives "2." then 2 + 1 = 3.
-    ''' A value whose text form has no "." is returned unchanged.
+    ''' A value whose text form has no decimal separator of the current culture is returned
+    ''' unchanged.
     ''' </summary>
     Function roundUp(ByVal dblValue As Double) As Double
         Dim dpPlace As Long
 
-        dpPlace = InStr(1, dblValue, ".", CompareMethod.Text)
+        dpPlace = InStr(1, dblValue, Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator, CompareMethod.Text)
         If dpPlace > 0 Then
             roundUp = CType(Left(dblValue, dpPlace), Double) + 1
         Else

@@ -42,6 +42,8 @@ End Class
 Public Class Tsql
 
     Private Shared ReadOnly Starters As String() = {"INSERT", "UPDATE", "DELETE", "EXEC", "EXECUTE", "CREATE", "DECLARE", "USE", "DROP", "ALTER", "TRUNCATE", "PRINT", "COMMIT", "ROLLBACK"}
+    ''' <summary>SQLite keywords that T-SQL takes as plain names, such as a column named Limit.</summary>
+    Private Shared ReadOnly SqliteOnlyKeywords As String() = {"LIMIT", "OFFSET", "GROUPS", "ROW", "ROWS", "GLOB", "REGEXP", "TEMP", "WINDOW", "ACTION", "ABORT", "FAIL", "IGNORE", "QUERY", "PRAGMA", "ANALYZE", "ATTACH", "DETACH", "VACUUM", "INDEXED", "INSTEAD", "RAISE", "RENAME", "CONFLICT", "AFTER", "EXCLUSIVE", "NOTHING", "FILTER", "OTHERS", "TIES", "NULLS", "FIRST", "LAST", "DO", "GENERATED", "ALWAYS", "MATERIALIZED", "RETURNING", "AUTOINCREMENT"}
     Private Shared ReadOnly NotAliases As String() = {"WHERE", "ON", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL", "JOIN", "ORDER", "GROUP", "HAVING", "UNION", "SET", "VALUES", "SELECT", "AS", "WITH"}
 
     Public Shared Function Tokenize(ByVal sql As String) As List(Of Token)
@@ -288,7 +290,7 @@ Public Class Tsql
             ElseIf t.IsName AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).IsSym(".") Then
                 Dim parts = ReadName(tokens, i)
                 sb.Append(QualifiedName(parts, currentDb, databases) & " ")
-            ElseIf t.Kind = TokenKind.Ident Then
+            ElseIf t.Kind = TokenKind.Ident OrElse t.IsWord(SqliteOnlyKeywords) Then
                 sb.Append("""" & t.Text & """ ")
                 i += 1
             Else
