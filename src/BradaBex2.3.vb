@@ -176,6 +176,7 @@ Partial Public Class BradaBex2
         Try
             ConSettings.GetConnectionValues()
             GetUsersDataTableByCompanyDates(1, Now, Now)
+            AddMissingGC()
         Catch ex As Exception
 
         End Try

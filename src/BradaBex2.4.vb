@@ -53,12 +53,12 @@ Partial Public Class BradaBex2
                         oGroupIN.ID = Record(0) & "IN"
                         oGroupIN.Save()
                     Catch ex As Exception
-                        Dim logEntry = New ErrorMessage("Problem Creating Group Codes: " & Record(0), ex.Message, Now, "BradaBex")
+                        Dim logEntry = New ErrorMessage("Problem Creating Group Codes: " & Record(0), ex.Message, Now, 0, "BradaBex")
                     End Try
 
                 Next
             Catch ex As Exception
-                Dim logEntry = New ErrorMessage("Problem Creating Group , Batch Failed", ex.Message, Now, "BradaBex")
+                Dim logEntry = New ErrorMessage("Problem Creating Group , Batch Failed", ex.Message, Now, 0, "BradaBex")
             Finally
 
                 If RightfaxServer IsNot Nothing Then

@@ -39,16 +39,17 @@ Public Class Session
     End Function
 
     Private Shared Function Open(ByVal file As String) As SqliteConnection
-        Dim c As New SqliteConnection("Data Source=" & file & ";Version=3;Default Timeout=60")
+        Dim c As New SqliteConnection("Data Source=" & file & ";Version=3;Default Timeout=60;Journal Mode=WAL")
         c.Open()
         Using cmd = c.CreateCommand()
-            cmd.CommandText = "PRAGMA journal_mode=WAL; CREATE TABLE IF NOT EXISTS __procedures (name TEXT PRIMARY KEY COLLATE NOCASE, params TEXT, body TEXT)"
+            cmd.CommandText = "CREATE TABLE IF NOT EXISTS __procedures (name TEXT PRIMARY KEY COLLATE NOCASE, params TEXT, body TEXT)"
             cmd.ExecuteNonQuery()
         End Using
         Return c
     End Function
 
     Public Sub Use(ByVal database As String)
+        If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_TRACE") = "1" Then Console.Error.WriteLine("USE " & database)
         If InTransaction Then Throw New InvalidOperationException("USE is not allowed in a transaction.")
         If conn IsNot Nothing Then conn.Dispose()
         Me.Database = database
@@ -76,11 +77,13 @@ Public Class Session
     End Function
 
     Public Sub BeginTransaction()
+        If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_TRACE") = "1" Then Console.Error.WriteLine("BEGIN TRANSACTION in " & Database)
         If Not InTransaction Then Exec("BEGIN IMMEDIATE")
         InTransaction = True
     End Sub
 
     Public Sub EndTransaction(ByVal commit As Boolean)
+        If Environment.GetEnvironmentVariable("SQLSERVER_STANDIN_TRACE") = "1" Then Console.Error.WriteLine(If(commit, "COMMIT in ", "ROLLBACK in ") & Database)
         If InTransaction Then Exec(If(commit, "COMMIT", "ROLLBACK"))
         InTransaction = False
     End Sub
