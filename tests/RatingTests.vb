@@ -23,6 +23,22 @@ Public Class RatingTests
     End Sub
 
     <Fact>
+    Public Sub PassImportsNewRightFaxDocumentsOnce()
+        Db.Product(8, 5, 45)
+        Db.Exec("INSERT INTO rightfax..Users (UserID, UserName) VALUES ('joe', 'Joe')")
+        Dim owner As Integer = CInt(Db.Scalar("SELECT MAX(handle) FROM rightfax..Users"))
+        Db.Exec("INSERT INTO rightfax..Documents (OwnerID, Destination, FromPhoneNum, CreationTime, ElapsedSendTime, Status, SendChannel) VALUES (@p0, '082 555 0001', '0215551234', @p1, 100, 16, 3)", owner, Now)
+        Dim handle As Integer = CInt(Db.Scalar("SELECT MAX(handle) FROM rightfax..Documents"))
+        Dim service As New TestService()
+        service.Tick()
+        service.Tick()
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM Fax")))
+        Dim fid As Long = CLng(Db.Scalar("SELECT FID FROM Fax WHERE ID = @p0 AND Username = 'joe' AND CompanyID = 10 AND GroupCode = 'ACME' AND LevelID = 2 AND Received = 0", handle))
+        Assert.Equal(1.5D, Db.Money(fid, "Price"))
+        Assert.True(CBool(Db.FaxValue(fid, "Rated")))
+    End Sub
+
+    <Fact>
     Public Sub StartRatesUnratedFaxesOldestFirstThenStopEndsTheTimer()
         Db.Product(39, 8, 0.5)
         Dim later As Long = Db.Fax("0215550001", 60, 4, received:=True, day:=2)
@@ -31,6 +47,7 @@ Public Class RatingTests
         Dim service As New TestService()
         service.Start()
         service.StopService()
+        Assert.Equal(5, BradaBex.ConSettings.ServiceTimerInterval)
         ' The earlier fax's 3 pages fall within the 5 free pages; the later one's 4 go past them.
         Assert.Equal(0D, Db.Money(earlier, "Cost"))
         Assert.Equal(2D, Db.Money(later, "Cost"))

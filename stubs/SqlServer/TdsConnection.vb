@@ -11,8 +11,6 @@ Public Class TdsConnection
     Private ReadOnly folder As String
     Private session As Session
     Private packetSize As Integer = 4096
-    Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
-    Private Shared ReadOnly Epoch As New DateTime(1900, 1, 1)
 
     Public Sub New(ByVal client As TcpClient, ByVal folder As String)
         Me.client = client
@@ -116,14 +114,14 @@ Public Class TdsConnection
         End Try
         w.EnvChange(1, database, "master")
         w.Byte1(&HE3)
-        w.UShort2(CUShort(3 + Collation.Length))
+        w.WriteUShort(CUShort(3 + TokenWriter.Collation.Length))
         w.Byte1(7)
-        w.Byte1(CByte(Collation.Length))
-        w.Bytes(Collation)
+        w.Byte1(CByte(TokenWriter.Collation.Length))
+        w.Bytes(TokenWriter.Collation)
         w.Byte1(0)
         Dim name As String = "Microsoft SQL Server"
         w.Byte1(&HAD)
-        w.UShort2(CUShort(1 + 4 + 1 + name.Length * 2 + 4))
+        w.WriteUShort(CUShort(1 + 4 + 1 + name.Length * 2 + 4))
         w.Byte1(1)
         w.Bytes({&H74, 0, 0, 4})
         w.BVarChar(name)
@@ -136,8 +134,8 @@ Public Class TdsConnection
     Private Shared Function Done(ByVal token As Byte, ByVal status As Integer, ByVal command As Integer, ByVal count As Long) As Byte()
         Dim w As New TokenWriter
         w.Byte1(token)
-        w.UShort2(CUShort(status))
-        w.UShort2(CUShort(command))
+        w.WriteUShort(CUShort(status))
+        w.WriteUShort(CUShort(command))
         w.Bytes(BitConverter.GetBytes(count))
         Return w.ToArray()
     End Function
@@ -165,10 +163,10 @@ Public Class TdsConnection
             Select Case request
                 Case 5
                     session.BeginTransaction()
-                    w.Byte1(&HE3) : w.UShort2(CUShort(3 + 8)) : w.Byte1(8) : w.Byte1(8) : w.Bytes(descriptor) : w.Byte1(0)
+                    w.Byte1(&HE3) : w.WriteUShort(CUShort(3 + 8)) : w.Byte1(8) : w.Byte1(8) : w.Bytes(descriptor) : w.Byte1(0)
                 Case 7, 8
                     session.EndTransaction(request = 7)
-                    w.Byte1(&HE3) : w.UShort2(CUShort(3 + 8)) : w.Byte1(CByte(If(request = 7, 9, 10))) : w.Byte1(0) : w.Byte1(8) : w.Bytes(descriptor)
+                    w.Byte1(&HE3) : w.WriteUShort(CUShort(3 + 8)) : w.Byte1(CByte(If(request = 7, 9, 10))) : w.Byte1(0) : w.Byte1(8) : w.Bytes(descriptor)
             End Select
             w.Bytes(Done(&HFD, 0, 0, 0))
         Catch ex As Exception
@@ -180,15 +178,15 @@ Public Class TdsConnection
 
     Private Function Rpc(ByVal m As Byte()) As Byte()
         Dim r As New TdsReader(m, SkipHeaders(m))
-        Dim nameLength As Integer = r.UShort2()
+        Dim nameLength As Integer = r.ReadUShort()
         Dim procedure As String = Nothing
         Dim procId As Integer = 0
         If nameLength = &HFFFF Then
-            procId = r.UShort2()
+            procId = r.ReadUShort()
         Else
             procedure = r.Chars(nameLength)
         End If
-        r.UShort2()
+        r.ReadUShort()
         Dim values As New List(Of Object)
         Dim names As New List(Of String)
         Dim types As New List(Of String)
@@ -263,7 +261,8 @@ End Class
 ''' <summary>Writes TDS tokens and values.</summary>
 Public Class TokenWriter
     Private ReadOnly s As New MemoryStream
-    Private Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
+    ''' <summary>SQL_Latin1_General_CP1_CI_AS.</summary>
+    Public Shared ReadOnly Collation As Byte() = {&H9, &H4, &HD0, &H0, &H34}
 
     Public Function ToArray() As Byte()
         Return s.ToArray()
@@ -277,7 +276,7 @@ Public Class TokenWriter
         s.Write(b, 0, b.Length)
     End Sub
 
-    Public Sub UShort2(ByVal v As UShort)
+    Public Sub WriteUShort(ByVal v As UShort)
         Bytes(BitConverter.GetBytes(v))
     End Sub
 
@@ -288,7 +287,7 @@ Public Class TokenWriter
 
     Public Sub EnvChange(ByVal type As Byte, ByVal newValue As String, ByVal oldValue As String)
         Byte1(&HE3)
-        UShort2(CUShort(3 + 2 * (newValue.Length + oldValue.Length)))
+        WriteUShort(CUShort(3 + 2 * (newValue.Length + oldValue.Length)))
         Byte1(type)
         BVarChar(newValue)
         BVarChar(oldValue)
@@ -298,11 +297,11 @@ Public Class TokenWriter
         If message.Length > 4000 Then message = message.Substring(0, 4000)
         Dim server As String = "BradaBexSqlStandIn"
         Byte1(&HAA)
-        UShort2(CUShort(4 + 1 + 1 + 2 + message.Length * 2 + 1 + server.Length * 2 + 1 + 4))
+        WriteUShort(CUShort(4 + 1 + 1 + 2 + message.Length * 2 + 1 + server.Length * 2 + 1 + 4))
         Bytes(BitConverter.GetBytes(number))
         Byte1(1)
         Byte1(severity)
-        UShort2(CUShort(message.Length))
+        WriteUShort(CUShort(message.Length))
         Bytes(Encoding.Unicode.GetBytes(message))
         BVarChar(server)
         Byte1(0)
@@ -311,10 +310,10 @@ Public Class TokenWriter
 
     Public Sub ColumnMetadata(ByVal columns As List(Of Column))
         Byte1(&H81)
-        UShort2(CUShort(columns.Count))
+        WriteUShort(CUShort(columns.Count))
         For Each c In columns
             Bytes(BitConverter.GetBytes(0))
-            UShort2(&H9)
+            WriteUShort(&H9)
             Dim typeName As String = c.SqlType.ToLowerInvariant()
             Select Case Tsql.BaseType(typeName)
                 Case "bigint" : Byte1(&H26) : Byte1(8)
@@ -329,8 +328,8 @@ Public Class TokenWriter
                     Byte1(&H6A) : Byte1(17) : Byte1(38) : Byte1(CByte(Session.Scale(typeName)))
                 Case "datetime", "smalldatetime", "date", "datetime2" : Byte1(&H6F) : Byte1(8)
                 Case "uniqueidentifier" : Byte1(&H24) : Byte1(16)
-                Case "varbinary", "binary", "image", "timestamp", "rowversion" : Byte1(&HA5) : UShort2(8000)
-                Case Else : Byte1(&HE7) : UShort2(8000) : Bytes(Collation)
+                Case "varbinary", "binary", "image", "timestamp", "rowversion" : Byte1(&HA5) : WriteUShort(8000)
+                Case Else : Byte1(&HE7) : WriteUShort(8000) : Bytes(Collation)
             End Select
             BVarChar(c.Name)
         Next
@@ -382,14 +381,14 @@ Public Class TokenWriter
                     If isNull Then Byte1(0) : Continue For
                     Byte1(16) : Bytes(If(TypeOf v Is Guid, CType(v, Guid), New Guid(CStr(v))).ToByteArray())
                 Case "varbinary", "binary", "image", "timestamp", "rowversion"
-                    If isNull Then UShort2(&HFFFF) : Continue For
+                    If isNull Then WriteUShort(&HFFFF) : Continue For
                     Dim b As Byte() = CType(v, Byte())
-                    UShort2(CUShort(b.Length)) : Bytes(b)
+                    WriteUShort(CUShort(b.Length)) : Bytes(b)
                 Case Else
-                    If isNull Then UShort2(&HFFFF) : Continue For
+                    If isNull Then WriteUShort(&HFFFF) : Continue For
                     Dim text As String = If(TypeOf v Is Double OrElse TypeOf v Is Decimal, Convert.ToString(v, Globalization.CultureInfo.InvariantCulture), Convert.ToString(v, Globalization.CultureInfo.InvariantCulture))
                     If text.Length > 32000 Then text = text.Substring(0, 32000)
-                    UShort2(CUShort(text.Length * 2)) : Bytes(Encoding.Unicode.GetBytes(text))
+                    WriteUShort(CUShort(text.Length * 2)) : Bytes(Encoding.Unicode.GetBytes(text))
             End Select
         Next
     End Sub
@@ -410,7 +409,7 @@ Public Class TdsReader
         Return m(Position - 1)
     End Function
 
-    Public Function UShort2() As Integer
+    Public Function ReadUShort() As Integer
         Position += 2
         Return BitConverter.ToUInt16(m, Position - 2)
     End Function
@@ -514,7 +513,7 @@ Public Class TdsReader
                 Dim days As Integer = b(length - 3) Or (b(length - 2) << 8) Or (b(length - 1) << 16)
                 Return New DateTime(1, 1, 1).AddDays(days).AddTicks(time * CLng(Math.Pow(10, 7 - scale)))
             Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD
-                Dim maxLength As Integer = UShort2()
+                Dim maxLength As Integer = ReadUShort()
                 Dim unicode As Boolean = type = &HE7 OrElse type = &HEF
                 Dim binary As Boolean = type = &HA5 OrElse type = &HAD
                 If Not binary Then Take(5)
@@ -523,7 +522,7 @@ Public Class TdsReader
                 If maxLength = &HFFFF Then
                     b = Plp()
                 Else
-                    Dim length As Integer = UShort2()
+                    Dim length As Integer = ReadUShort()
                     b = If(length = &HFFFF, Nothing, Take(length))
                 End If
                 If b Is Nothing Then Return Nothing
