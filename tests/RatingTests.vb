@@ -44,8 +44,12 @@ Public Class RatingTests
         Dim later As Long = Db.Fax("0215550001", 60, 4, received:=True, day:=2)
         Dim earlier As Long = Db.Fax("0215550001", 60, 3, received:=True, day:=1)
         Dim events As Integer = Db.EventCount()
+        Db.Exec("INSERT INTO rightfax..Groups (GroupID) VALUES ('ROOT')")
+        Db.Exec("INSERT INTO rightfax..Groups (GroupID) VALUES ('ACME')")
         Dim service As New TestService()
         service.Start()
+        ' The timer's first pass starts 10 ms after the start; it is let finish before the stop.
+        Threading.Thread.Sleep(1000)
         service.StopService()
         Assert.Equal(5, BradaBex.ConSettings.ServiceTimerInterval)
         ' The earlier fax's 3 pages fall within the 5 free pages; the later one's 4 go past them.
