@@ -22,7 +22,7 @@ Public Class PublicCallsTests
 
     <Fact>
     Public Sub UpdateCreditReturnsTheCostToUserCompanyChainAndGroupCode()
-        Db.Exec("INSERT INTO GroupCodeLimit (GroupCode, Limit, Balance) VALUES ('BRANCH', 100, 10)")
+        Db.Exec("INSERT INTO GroupCodeLimit (GroupCode, [Limit], Balance) VALUES ('BRANCH', 100, 10)")
         Dim service As New TestService()
         service.UpdateCredit(CostedFax("sue", 30, 1.5D))
         Assert.Equal(2.5, Balance("SELECT Credit_Balance FROM UserData WHERE Username = @p0", "sue"))

@@ -10,12 +10,7 @@ Namespace Microsoft.ApplicationBlocks.Data
         Private Shared Function NewCommand(ByVal connection As SqlConnection, ByVal commandType As CommandType, ByVal commandText As String, ByVal commandParameters As SqlParameter()) As SqlCommand
             Dim command As New SqlCommand(commandText, connection)
             command.CommandType = commandType
-            If commandParameters IsNot Nothing Then
-                For Each parameter As SqlParameter In commandParameters
-                    If parameter.Value Is Nothing Then parameter.Value = DBNull.Value
-                    command.Parameters.Add(parameter)
-                Next
-            End If
+            command.Parameters.AddRange(commandParameters)
             Return command
         End Function
 
@@ -43,13 +38,8 @@ Namespace Microsoft.ApplicationBlocks.Data
 
         ''' <summary>Runs the stored procedure spName with the values as its parameters, in order.</summary>
         Public Shared Function ExecuteDataset(ByVal connectionString As String, ByVal spName As String, ByVal ParamArray parameterValues As Object()) As DataSet
-            Dim names As New List(Of String)
-            Dim parameters As New List(Of SqlParameter)
-            For i As Integer = 0 To parameterValues.Length - 1
-                names.Add("@p" & i)
-                parameters.Add(New SqlParameter("@p" & i, If(parameterValues(i), DBNull.Value)))
-            Next
-            Return ExecuteDataset(connectionString, CommandType.Text, "EXEC " & spName & " " & String.Join(", ", names), parameters.ToArray())
+            Dim parameters As SqlParameter() = parameterValues.Select(Function(value, i) New SqlParameter("@p" & i, value)).ToArray()
+            Return ExecuteDataset(connectionString, CommandType.Text, "EXEC " & spName & " " & String.Join(", ", parameters.Select(Function(p) p.ParameterName)), parameters)
         End Function
 
     End Class

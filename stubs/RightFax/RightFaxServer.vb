@@ -22,8 +22,6 @@ Namespace RightFaxStandIn
         End Function
     End Class
 
-    <ComVisible(True)>
-    <ClassInterface(ClassInterfaceType.None)>
     Public Class FaxServer
         Implements RFCOMAPILib.FaxServer
 
@@ -51,8 +49,6 @@ Namespace RightFaxStandIn
         End Function
     End Class
 
-    <ComVisible(True)>
-    <ClassInterface(ClassInterfaceType.None)>
     Public Class Group
         Implements RFCOMAPILib.Group
 

@@ -5,6 +5,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Text.RegularExpressions
 Imports System.Threading
 
 Public Module Program
@@ -37,21 +38,13 @@ Public Module Program
     End Function
 
     Private Function RunScript(ByVal folder As String, ByVal database As String, ByVal script As String) As Boolean
+        Dim batches As String() = Regex.Split(File.ReadAllText(script), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
         Using s As New Session(folder, database)
-            Dim batch As New System.Text.StringBuilder
-            For Each line In File.ReadAllLines(script).Concat({"GO"})
-                If line.Trim().Equals("GO", StringComparison.OrdinalIgnoreCase) Then
-                    For Each result In s.ExecuteBatch(batch.ToString(), Nothing, Nothing)
-                        If result.Err IsNot Nothing Then
-                            Console.Error.WriteLine(script & ": " & result.Err & vbLf & batch.ToString())
-                            s.Dispose()
-                            File.Delete(Session.FileOf(folder, database))
-                            Return False
-                        End If
-                    Next
-                    batch.Clear()
-                Else
-                    batch.AppendLine(line)
+            For Each batch In batches
+                Dim failed As Result = s.ExecuteBatch(batch, Nothing).Find(Function(r) r.Err IsNot Nothing)
+                If failed IsNot Nothing Then
+                    Console.Error.WriteLine(script & ": " & failed.Err & vbLf & batch)
+                    Return False
                 End If
             Next
         End Using

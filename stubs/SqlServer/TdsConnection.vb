@@ -1,5 +1,5 @@
 ' Stand-in for SQL Server: one client connection speaking TDS 7.4 (MS-TDS): prelogin without
-' encryption, login, SQL batches, RPC sp_executesql, the transaction manager and attention.
+' encryption, login, SQL batches, RPC sp_executesql and the transaction manager.
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Text
@@ -21,18 +21,15 @@ Public Class TdsConnection
     Public Sub Run()
         Try
             While True
-                Dim type As Integer, status As Integer
-                Dim message As Byte() = ReadMessage(type, status)
+                Dim type As Integer
+                Dim message As Byte() = ReadMessage(type)
                 If message Is Nothing Then Exit While
-                ' A pooled connection that is reused asks for a reset: an open transaction is undone.
-                If (status And &H18) <> 0 AndAlso session IsNot Nothing AndAlso session.InTransaction Then session.EndTransaction(False)
                 Select Case type
                     Case &H12 : Send(&H4, Prelogin())
                     Case &H10 : Send(&H4, Login(message))
                     Case &H1 : Send(&H4, Batch(message))
                     Case &H3 : Send(&H4, Rpc(message))
                     Case &HE : Send(&H4, Transaction(message))
-                    Case &H6 : Send(&H4, Done(&HFD, &H20, 0, 0))
                 End Select
             End While
         Catch ex As IOException
@@ -54,15 +51,12 @@ Public Class TdsConnection
         Return buffer
     End Function
 
-    Private Function ReadMessage(ByRef type As Integer, ByRef status As Integer) As Byte()
+    Private Function ReadMessage(ByRef type As Integer) As Byte()
         Dim body As New MemoryStream
-        Dim first As Boolean = True
         Do
             Dim header As Byte() = ReadExactly(8)
             If header Is Nothing Then Return Nothing
             type = header(0)
-            If first Then status = header(1)
-            first = False
             Dim length As Integer = header(2) * 256 + header(3)
             Dim data As Byte() = ReadExactly(length - 8)
             If data Is Nothing Then Return Nothing
@@ -100,18 +94,12 @@ Public Class TdsConnection
     End Function
 
     Private Function Login(ByVal m As Byte()) As Byte()
-        packetSize = Math.Max(512, Math.Min(32767, BitConverter.ToInt32(m, 8)))
+        packetSize = BitConverter.ToInt32(m, 8)
         Dim dbOffset As Integer = BitConverter.ToUInt16(m, 68)
         Dim dbLength As Integer = BitConverter.ToUInt16(m, 70)
         Dim database As String = If(dbLength > 0, Encoding.Unicode.GetString(m, dbOffset, dbLength * 2), "master")
+        session = New Session(folder, database)
         Dim w As New TokenWriter
-        Try
-            session = New Session(folder, database)
-        Catch ex As Exception
-            w.ErrorToken(4060, "Cannot open database """ & database & """ requested by the login. " & ex.Message, 14)
-            w.Bytes(Done(&HFD, 2, 0, 0))
-            Return w.ToArray()
-        End Try
         w.EnvChange(1, database, "master")
         w.Byte1(&HE3)
         w.WriteUShort(CUShort(3 + TokenWriter.Collation.Length))
@@ -151,7 +139,7 @@ Public Class TdsConnection
     Private Function Batch(ByVal m As Byte()) As Byte()
         Dim start As Integer = SkipHeaders(m)
         Dim sql As String = Encoding.Unicode.GetString(m, start, m.Length - start)
-        Return Results(session.ExecuteBatch(sql, Nothing, Nothing), False)
+        Return Results(session.ExecuteBatch(sql, Nothing), False)
     End Function
 
     Private Function Transaction(ByVal m As Byte()) As Byte()
@@ -176,53 +164,21 @@ Public Class TdsConnection
         Return w.ToArray()
     End Function
 
+    ''' <summary>sp_executesql: the statement, the declaration of its parameters, then their values.</summary>
     Private Function Rpc(ByVal m As Byte()) As Byte()
         Dim r As New TdsReader(m, SkipHeaders(m))
-        Dim nameLength As Integer = r.ReadUShort()
-        Dim procedure As String = Nothing
-        Dim procId As Integer = 0
-        If nameLength = &HFFFF Then
-            procId = r.ReadUShort()
-        Else
-            procedure = r.Chars(nameLength)
-        End If
+        If r.ReadUShort() = &HFFFF Then r.ReadUShort()
         r.ReadUShort()
         Dim values As New List(Of Object)
-        Dim names As New List(Of String)
-        Dim types As New List(Of String)
-        While r.Position < m.Length AndAlso m(r.Position) <> &H80 AndAlso m(r.Position) <> &HFF
-            names.Add(r.Chars(r.Byte1()).ToLowerInvariant())
-            r.Byte1()
-            Dim typeName As String = Nothing
-            values.Add(r.Value(typeName))
-            types.Add(typeName)
-        End While
         Dim params As New Dictionary(Of String, Object)
-        Dim paramTypes As New Dictionary(Of String, String)
-        Dim sql As String
-        If procId = 10 OrElse (procedure IsNot Nothing AndAlso procedure.ToLowerInvariant().EndsWith("sp_executesql")) Then
-            sql = CStr(values(0))
-            Dim declared As New Dictionary(Of String, String)
-            If values.Count > 1 AndAlso values(1) IsNot Nothing Then
-                For Each d In Tsql.SplitList(Tsql.Tokenize(CStr(values(1))), 0, Tsql.Tokenize(CStr(values(1))).Count)
-                    If d.Count > 1 Then declared(d(0).Text.ToLowerInvariant()) = Tsql.Join(d.GetRange(1, d.Count - 1)).Replace(" ", "").ToLowerInvariant()
-                Next
-            End If
-            For i As Integer = 2 To values.Count - 1
-                params(names(i)) = values(i)
-                paramTypes(names(i)) = If(declared.ContainsKey(names(i)), declared(names(i)), types(i))
-            Next
-        Else
-            Dim args As New List(Of String)
-            For i As Integer = 0 To values.Count - 1
-                Dim name As String = If(names(i) = "", "@arg" & i, names(i))
-                params(name) = values(i)
-                paramTypes(name) = types(i)
-                args.Add(If(names(i) = "", name, names(i) & " = " & names(i)))
-            Next
-            sql = "EXEC " & procedure & " " & String.Join(", ", args)
-        End If
-        Return Results(session.ExecuteBatch(sql, params, paramTypes), True)
+        While r.Position < m.Length
+            Dim name As String = r.Chars(r.Byte1()).ToLowerInvariant()
+            r.Byte1()
+            Dim value As Object = r.Value()
+            If values.Count >= 2 Then params(name) = value
+            values.Add(value)
+        End While
+        Return Results(session.ExecuteBatch(CStr(values(0)), params), True)
     End Function
 
     Private Shared Function Results(ByVal list As List(Of Result), ByVal rpc As Boolean) As Byte()
@@ -294,7 +250,6 @@ Public Class TokenWriter
     End Sub
 
     Public Sub ErrorToken(ByVal number As Integer, ByVal message As String, ByVal severity As Byte)
-        If message.Length > 4000 Then message = message.Substring(0, 4000)
         Dim server As String = "BradaBexSqlStandIn"
         Byte1(&HAA)
         WriteUShort(CUShort(4 + 1 + 1 + 2 + message.Length * 2 + 1 + server.Length * 2 + 1 + 4))
@@ -317,18 +272,16 @@ Public Class TokenWriter
             Dim typeName As String = c.SqlType.ToLowerInvariant()
             Select Case Tsql.BaseType(typeName)
                 Case "bigint" : Byte1(&H26) : Byte1(8)
-                Case "int", "integer" : Byte1(&H26) : Byte1(4)
+                Case "int" : Byte1(&H26) : Byte1(4)
                 Case "smallint" : Byte1(&H26) : Byte1(2)
                 Case "tinyint" : Byte1(&H26) : Byte1(1)
                 Case "bit" : Byte1(&H68) : Byte1(1)
                 Case "float" : Byte1(&H6D) : Byte1(8)
-                Case "real" : Byte1(&H6D) : Byte1(4)
-                Case "money", "smallmoney" : Byte1(&H6E) : Byte1(8)
-                Case "decimal", "numeric"
+                Case "money" : Byte1(&H6E) : Byte1(8)
+                Case "decimal"
                     Byte1(&H6A) : Byte1(17) : Byte1(38) : Byte1(CByte(Session.Scale(typeName)))
-                Case "datetime", "smalldatetime", "date", "datetime2" : Byte1(&H6F) : Byte1(8)
+                Case "datetime", "date" : Byte1(&H6F) : Byte1(8)
                 Case "uniqueidentifier" : Byte1(&H24) : Byte1(16)
-                Case "varbinary", "binary", "image", "timestamp", "rowversion" : Byte1(&HA5) : WriteUShort(8000)
                 Case Else : Byte1(&HE7) : WriteUShort(8000) : Bytes(Collation)
             End Select
             BVarChar(c.Name)
@@ -342,7 +295,7 @@ Public Class TokenWriter
             Dim typeName As String = columns(i).SqlType.ToLowerInvariant()
             Dim isNull As Boolean = v Is Nothing OrElse TypeOf v Is DBNull
             Select Case Tsql.BaseType(typeName)
-                Case "bigint", "int", "integer", "smallint", "tinyint"
+                Case "bigint", "int", "smallint", "tinyint"
                     Dim size As Integer = If(Tsql.BaseType(typeName) = "bigint", 8, If(Tsql.BaseType(typeName) = "smallint", 2, If(Tsql.BaseType(typeName) = "tinyint", 1, 4)))
                     If isNull Then Byte1(0) : Continue For
                     Byte1(CByte(size))
@@ -350,44 +303,35 @@ Public Class TokenWriter
                 Case "bit"
                     If isNull Then Byte1(0) : Continue For
                     Byte1(1) : Byte1(CByte(If(Convert.ToBoolean(v), 1, 0)))
-                Case "float", "real"
+                Case "float"
                     If isNull Then Byte1(0) : Continue For
-                    If Tsql.BaseType(typeName) = "real" Then
-                        Byte1(4) : Bytes(BitConverter.GetBytes(Convert.ToSingle(v)))
-                    Else
-                        Byte1(8) : Bytes(BitConverter.GetBytes(Convert.ToDouble(v)))
-                    End If
-                Case "money", "smallmoney"
+                    Byte1(8) : Bytes(BitConverter.GetBytes(Convert.ToDouble(v)))
+                Case "money"
                     If isNull Then Byte1(0) : Continue For
                     Dim scaled As Long = Decimal.ToInt64(Decimal.Round(Convert.ToDecimal(v) * 10000D))
                     Byte1(8)
                     Bytes(BitConverter.GetBytes(CInt(scaled >> 32)))
                     Bytes(BitConverter.GetBytes(CInt(scaled And &HFFFFFFFFL)))
-                Case "decimal", "numeric"
+                Case "decimal"
                     If isNull Then Byte1(0) : Continue For
                     Dim d As Decimal = Decimal.Round(Convert.ToDecimal(v), Session.Scale(typeName))
                     Dim whole As Decimal = Decimal.Truncate(Math.Abs(d) * CDec(Math.Pow(10, Session.Scale(typeName))))
                     Dim bits As Integer() = Decimal.GetBits(whole)
                     Byte1(17) : Byte1(CByte(If(d < 0, 0, 1)))
                     Bytes(BitConverter.GetBytes(bits(0))) : Bytes(BitConverter.GetBytes(bits(1))) : Bytes(BitConverter.GetBytes(bits(2))) : Bytes(BitConverter.GetBytes(0))
-                Case "datetime", "smalldatetime", "date", "datetime2"
+                Case "datetime", "date"
                     If isNull Then Byte1(0) : Continue For
-                    Dim d As DateTime = If(TypeOf v Is DateTime, CType(v, DateTime), DateTime.Parse(CStr(v), Globalization.CultureInfo.InvariantCulture))
+                    Dim d As DateTime = CType(v, DateTime)
                     Dim ticks As Long = CLng(Math.Round(d.TimeOfDay.TotalMilliseconds * 0.3))
                     Dim days As Integer = (d.Date - New DateTime(1900, 1, 1)).Days
                     If ticks >= 25920000 Then ticks = 0 : days += 1
                     Byte1(8) : Bytes(BitConverter.GetBytes(days)) : Bytes(BitConverter.GetBytes(CUInt(ticks)))
                 Case "uniqueidentifier"
                     If isNull Then Byte1(0) : Continue For
-                    Byte1(16) : Bytes(If(TypeOf v Is Guid, CType(v, Guid), New Guid(CStr(v))).ToByteArray())
-                Case "varbinary", "binary", "image", "timestamp", "rowversion"
-                    If isNull Then WriteUShort(&HFFFF) : Continue For
-                    Dim b As Byte() = CType(v, Byte())
-                    WriteUShort(CUShort(b.Length)) : Bytes(b)
+                    Byte1(16) : Bytes(CType(v, Guid).ToByteArray())
                 Case Else
                     If isNull Then WriteUShort(&HFFFF) : Continue For
-                    Dim text As String = If(TypeOf v Is Double OrElse TypeOf v Is Decimal, Convert.ToString(v, Globalization.CultureInfo.InvariantCulture), Convert.ToString(v, Globalization.CultureInfo.InvariantCulture))
-                    If text.Length > 32000 Then text = text.Substring(0, 32000)
+                    Dim text As String = Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)
                     WriteUShort(CUShort(text.Length * 2)) : Bytes(Encoding.Unicode.GetBytes(text))
             End Select
         Next
@@ -443,81 +387,36 @@ Public Class TdsReader
         Return data.ToArray()
     End Function
 
-    ''' <summary>Reads TYPE_INFO and the value; typeName is the SQL Server type.</summary>
-    Public Function Value(ByRef typeName As String) As Object
+    ''' <summary>Reads TYPE_INFO and the value of a parameter of the types that SqlClient sends here.</summary>
+    Public Function Value() As Object
         Dim type As Integer = Byte1()
         Select Case type
-            Case &H30 : typeName = "tinyint" : Return CLng(Byte1())
-            Case &H32 : typeName = "bit" : Return Byte1() <> 0
-            Case &H34 : typeName = "smallint" : Return CLng(BitConverter.ToInt16(Take(2), 0))
-            Case &H38 : typeName = "int" : Return CLng(Int())
-            Case &H7F : typeName = "bigint" : Return BitConverter.ToInt64(Take(8), 0)
-            Case &H3E : typeName = "float" : Return BitConverter.ToDouble(Take(8), 0)
-            Case &H3B : typeName = "real" : Return CDbl(BitConverter.ToSingle(Take(4), 0))
             Case &H26, &H68, &H6D, &H6E, &H6F, &H24
-                Dim maxLength As Integer = Byte1()
+                Byte1()
                 Dim length As Integer = Byte1()
-                If length = 0 Then
-                    typeName = NameOf1(type, maxLength)
-                    Return Nothing
-                End If
+                If length = 0 Then Return Nothing
                 Dim b As Byte() = Take(length)
-                typeName = NameOf1(type, length)
                 Select Case type
-                    Case &H26
-                        Select Case length
-                            Case 1 : Return CLng(b(0))
-                            Case 2 : Return CLng(BitConverter.ToInt16(b, 0))
-                            Case 4 : Return CLng(BitConverter.ToInt32(b, 0))
-                            Case Else : Return BitConverter.ToInt64(b, 0)
-                        End Select
+                    Case &H26 : Return If(length = 8, BitConverter.ToInt64(b, 0), If(length = 4, BitConverter.ToInt32(b, 0), If(length = 2, BitConverter.ToInt16(b, 0), CLng(b(0)))))
                     Case &H68 : Return b(0) <> 0
-                    Case &H6D : Return If(length = 4, CDbl(BitConverter.ToSingle(b, 0)), BitConverter.ToDouble(b, 0))
-                    Case &H6E
-                        If length = 4 Then Return BitConverter.ToInt32(b, 0) / 10000D
-                        Return ((CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)) / 10000D
-                    Case &H6F
-                        If length = 4 Then Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(b, 0)).AddMinutes(BitConverter.ToUInt16(b, 2))
-                        Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
+                    Case &H6D : Return BitConverter.ToDouble(b, 0)
+                    Case &H6E : Return ((CLng(BitConverter.ToInt32(b, 0)) << 32) Or BitConverter.ToUInt32(b, 4)) / 10000D
+                    Case &H6F : Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(b, 4) / 0.3))
                     Case Else : Return New Guid(b)
                 End Select
             Case &H6A, &H6C
                 Byte1()
-                Dim precision As Integer = Byte1()
+                Byte1()
                 Dim scale As Integer = Byte1()
-                typeName = "decimal(" & precision & "," & scale & ")"
                 Dim length As Integer = Byte1()
                 If length = 0 Then Return Nothing
-                Dim sign As Integer = Byte1()
-                Dim b As Byte() = Take(length - 1)
+                Dim negative As Boolean = Byte1() = 0
                 Dim full(15) As Byte
-                Array.Copy(b, full, b.Length)
-                Dim d As New Decimal(BitConverter.ToInt32(full, 0), BitConverter.ToInt32(full, 4), BitConverter.ToInt32(full, 8), sign = 0, CByte(scale))
-                Return d
-            Case &H28
-                typeName = "date"
-                Dim length As Integer = Byte1()
-                If length = 0 Then Return Nothing
-                Dim b As Byte() = Take(3)
-                Return New DateTime(1, 1, 1).AddDays(b(0) Or (b(1) << 8) Or (b(2) << 16))
-            Case &H2A
-                typeName = "datetime2"
-                Dim scale As Integer = Byte1()
-                Dim length As Integer = Byte1()
-                If length = 0 Then Return Nothing
-                Dim b As Byte() = Take(length)
-                Dim time As Long = 0
-                For i As Integer = length - 4 To 0 Step -1
-                    time = (time << 8) Or b(i)
-                Next
-                Dim days As Integer = b(length - 3) Or (b(length - 2) << 8) Or (b(length - 1) << 16)
-                Return New DateTime(1, 1, 1).AddDays(days).AddTicks(time * CLng(Math.Pow(10, 7 - scale)))
-            Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD
+                Array.Copy(Take(length - 1), full, length - 1)
+                Return New Decimal(BitConverter.ToInt32(full, 0), BitConverter.ToInt32(full, 4), BitConverter.ToInt32(full, 8), negative, CByte(scale))
+            Case &HE7, &HA7
                 Dim maxLength As Integer = ReadUShort()
-                Dim unicode As Boolean = type = &HE7 OrElse type = &HEF
-                Dim binary As Boolean = type = &HA5 OrElse type = &HAD
-                If Not binary Then Take(5)
-                typeName = If(binary, "varbinary", If(unicode, "nvarchar", "varchar"))
+                Take(5)
                 Dim b As Byte()
                 If maxLength = &HFFFF Then
                     b = Plp()
@@ -526,29 +425,14 @@ Public Class TdsReader
                     b = If(length = &HFFFF, Nothing, Take(length))
                 End If
                 If b Is Nothing Then Return Nothing
-                If binary Then Return b
-                Return If(unicode, Encoding.Unicode.GetString(b), Encoding.GetEncoding(1252).GetString(b))
-            Case &H63, &H23, &H22
+                Return If(type = &HE7, Encoding.Unicode.GetString(b), Encoding.GetEncoding(1252).GetString(b))
+            Case &H63
                 Int()
-                If type <> &H22 Then Take(5)
-                typeName = If(type = &H63, "ntext", If(type = &H23, "text", "image"))
+                Take(5)
                 Dim length As Integer = Int()
                 If length < 0 Then Return Nothing
-                Dim b As Byte() = Take(length)
-                If type = &H22 Then Return b
-                Return If(type = &H63, Encoding.Unicode.GetString(b), Encoding.GetEncoding(1252).GetString(b))
+                Return Encoding.Unicode.GetString(Take(length))
         End Select
         Throw New NotSupportedException("TDS type 0x" & type.ToString("X2") & " is not supported by this stand-in.")
-    End Function
-
-    Private Shared Function NameOf1(ByVal type As Integer, ByVal length As Integer) As String
-        Select Case type
-            Case &H26 : Return If(length = 8, "bigint", If(length = 2, "smallint", If(length = 1, "tinyint", "int")))
-            Case &H68 : Return "bit"
-            Case &H6D : Return If(length = 4, "real", "float")
-            Case &H6E : Return "money"
-            Case &H6F : Return "datetime"
-            Case Else : Return "uniqueidentifier"
-        End Select
     End Function
 End Class

@@ -41,10 +41,8 @@ End Class
 
 Public Class Tsql
 
-    Private Shared ReadOnly Starters As String() = {"INSERT", "UPDATE", "DELETE", "EXEC", "EXECUTE", "CREATE", "DECLARE", "USE", "DROP", "ALTER", "TRUNCATE", "PRINT", "COMMIT", "ROLLBACK"}
-    ''' <summary>SQLite keywords that T-SQL takes as plain names, such as a column named Limit.</summary>
-    Private Shared ReadOnly SqliteOnlyKeywords As String() = {"LIMIT", "OFFSET", "GROUPS", "ROW", "ROWS", "GLOB", "REGEXP", "TEMP", "WINDOW", "ACTION", "ABORT", "FAIL", "IGNORE", "QUERY", "PRAGMA", "ANALYZE", "ATTACH", "DETACH", "VACUUM", "INDEXED", "INSTEAD", "RAISE", "RENAME", "CONFLICT", "AFTER", "EXCLUSIVE", "NOTHING", "FILTER", "OTHERS", "TIES", "NULLS", "FIRST", "LAST", "DO", "GENERATED", "ALWAYS", "MATERIALIZED", "RETURNING", "AUTOINCREMENT"}
-    Private Shared ReadOnly NotAliases As String() = {"WHERE", "ON", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "FULL", "JOIN", "ORDER", "GROUP", "HAVING", "UNION", "SET", "VALUES", "SELECT", "AS", "WITH"}
+    Private Shared ReadOnly Starters As String() = {"INSERT", "UPDATE", "DELETE", "EXEC", "EXECUTE", "CREATE"}
+    Private Shared ReadOnly NotAliases As String() = {"WHERE", "ON", "INNER", "LEFT", "RIGHT", "OUTER", "CROSS", "JOIN", "ORDER", "GROUP"}
 
     Public Shared Function Tokenize(ByVal sql As String) As List(Of Token)
         Dim list As New List(Of Token)
@@ -106,9 +104,7 @@ Public Class Tsql
         Dim result As New List(Of List(Of Token))
         Dim current As New List(Of Token)
         Dim depth As Integer = 0
-        Dim caseDepth As Integer = 0
-        For i As Integer = 0 To tokens.Count - 1
-            Dim t As Token = tokens(i)
+        For Each t In tokens
             If current.Count > 0 AndAlso current(0).IsWord("CREATE") AndAlso current.Count > 1 AndAlso current(1).IsWord("PROCEDURE", "PROC") Then
                 current.Add(t)
                 Continue For
@@ -117,34 +113,19 @@ Public Class Tsql
             If t.IsSym(")") Then depth -= 1
             If depth = 0 Then
                 Dim split As Boolean = False
-                If t.IsSym(";") Then
+                If t.IsSym(";") OrElse t.IsWord("BEGIN", "END") Then
                     If current.Count > 0 Then result.Add(current)
                     current = New List(Of Token)
                     Continue For
-                ElseIf t.IsWord("CASE") Then
-                    caseDepth += 1
-                ElseIf t.IsWord("END") Then
-                    If caseDepth > 0 Then
-                        caseDepth -= 1
-                    Else
-                        If current.Count > 0 Then result.Add(current)
-                        current = New List(Of Token)
-                        Continue For
-                    End If
-                ElseIf t.IsWord("BEGIN") AndAlso Not (i + 1 < tokens.Count AndAlso tokens(i + 1).IsWord("TRAN", "TRANSACTION")) Then
-                    If current.Count > 0 Then result.Add(current)
-                    current = New List(Of Token)
-                    Continue For
-                ElseIf t.IsWord(Starters) OrElse t.IsWord("BEGIN") Then
+                ElseIf t.IsWord(Starters) Then
                     split = True
                 ElseIf t.IsWord("SET") Then
                     split = current.Count = 0 OrElse Not current(0).IsWord("UPDATE")
                 ElseIf t.IsWord("SELECT") AndAlso current.Count > 0 Then
-                    Dim prev As Token = current(current.Count - 1)
-                    split = Not prev.IsWord("UNION", "ALL", "EXCEPT", "INTERSECT")
-                    If current(0).IsWord("INSERT") AndAlso Not current.Exists(Function(x) x.IsWord("VALUES")) Then split = False
+                    ' INSERT ... SELECT is one statement; INSERT ... VALUES (...) SELECT ... is two.
+                    split = Not current(0).IsWord("INSERT") OrElse current.Exists(Function(x) x.IsWord("VALUES"))
                 End If
-                If split AndAlso current.Count > 0 AndAlso Not (t.IsWord("TRAN", "TRANSACTION")) Then
+                If split AndAlso current.Count > 0 Then
                     result.Add(current)
                     current = New List(Of Token)
                 End If
@@ -207,9 +188,9 @@ Public Class Tsql
 
     Public Shared Function SqliteType(ByVal sqlType As String) As String
         Select Case BaseType(sqlType)
-            Case "bigint", "int", "smallint", "tinyint", "bit", "integer"
+            Case "bigint", "int", "smallint", "tinyint", "bit"
                 Return "INTEGER"
-            Case "float", "real", "money", "smallmoney", "decimal", "numeric"
+            Case "float", "money", "decimal"
                 Return "REAL"
             Case Else
                 Return "TEXT"
@@ -227,8 +208,8 @@ Public Class Tsql
         Return String.Join(" ", tokens.Select(Function(t) If(t.Kind = TokenKind.Str, "'" & t.Text & "'", t.Text)))
     End Function
 
-    ''' <summary>Writes one T-SQL statement as SQLite. Names in another database are listed in databases.</summary>
-    Public Shared Function Translate(ByVal tokens As List(Of Token), ByVal currentDb As String, ByVal databases As HashSet(Of String)) As String
+    ''' <summary>Writes one T-SQL statement as SQLite.</summary>
+    Public Shared Function Translate(ByVal tokens As List(Of Token), ByVal currentDb As String) As String
         Dim sb As New StringBuilder
         Dim limits As New Dictionary(Of Integer, String)
         Dim depth As Integer = 0
@@ -245,52 +226,31 @@ Public Class Tsql
                 depth -= 1
                 sb.Append(") ")
                 i += 1
-            ElseIf t.IsWord("UNION", "EXCEPT", "INTERSECT") AndAlso limits.ContainsKey(depth) Then
-                sb.Append("LIMIT " & limits(depth) & " " & t.Text & " ") : limits.Remove(depth)
-                i += 1
             ElseIf t.IsWord("TOP") Then
-                If nextIsOpen Then
-                    Dim c As Integer = Closing(tokens, i + 1)
-                    limits(depth) = Translate(tokens.GetRange(i + 2, c - i - 2), currentDb, databases)
-                    i = c + 1
-                Else
-                    limits(depth) = tokens(i + 1).Text
-                    i += 2
-                End If
+                Dim c As Integer = Closing(tokens, i + 1)
+                limits(depth) = Translate(tokens.GetRange(i + 2, c - i - 2), currentDb)
+                i = c + 1
             ElseIf t.IsWord("CONVERT") AndAlso nextIsOpen Then
                 Dim c As Integer = Closing(tokens, i + 1)
                 Dim args = SplitList(tokens, i + 2, c)
-                sb.Append("CAST( " & Translate(args(1), currentDb, databases) & " AS " & SqliteType(Join(args(0))) & " ) ")
+                sb.Append("CAST( " & Translate(args(1), currentDb) & " AS " & SqliteType(Join(args(0))) & " ) ")
                 i = c + 1
-            ElseIf t.IsWord("CAST") AndAlso nextIsOpen Then
-                Dim c As Integer = Closing(tokens, i + 1)
-                Dim asAt As Integer = c - 1
-                While asAt > i AndAlso Not tokens(asAt).IsWord("AS") : asAt -= 1 : End While
-                sb.Append("CAST( " & Translate(tokens.GetRange(i + 2, asAt - i - 2), currentDb, databases) & " AS " & SqliteType(Join(tokens.GetRange(asAt + 1, c - asAt - 1))) & " ) ")
-                i = c + 1
-            ElseIf t.IsWord("GETDATE") AndAlso nextIsOpen Then
-                sb.Append("strftime('%Y-%m-%d %H:%M:%f','now','localtime') ")
-                i += 3
             ElseIf t.IsWord("SCOPE_IDENTITY") AndAlso nextIsOpen Then
                 sb.Append("last_insert_rowid() ")
                 i += 3
-            ElseIf t.Kind = TokenKind.Word AndAlso nextIsOpen AndAlso t.IsWord("SUBSTRING", "LEN", "ISNULL") Then
-                sb.Append(If(t.IsWord("SUBSTRING"), "substr", If(t.IsWord("LEN"), "length", "ifnull")) & " ")
+            ElseIf t.Kind = TokenKind.Word AndAlso nextIsOpen AndAlso t.IsWord("SUBSTRING", "LEN") Then
+                sb.Append(If(t.IsWord("SUBSTRING"), "substr", "length") & " ")
                 i += 1
             ElseIf t.Kind = TokenKind.Param Then
-                Select Case t.Text.ToUpperInvariant()
-                    Case "@@ROWCOUNT" : sb.Append("changes() ")
-                    Case "@@IDENTITY" : sb.Append("last_insert_rowid() ")
-                    Case Else : sb.Append(t.Text.ToLowerInvariant() & " ")
-                End Select
+                sb.Append(t.Text.ToLowerInvariant() & " ")
                 i += 1
             ElseIf t.Kind = TokenKind.Str Then
                 sb.Append("'" & t.Text.Replace("'", "''") & "' ")
                 i += 1
             ElseIf t.IsName AndAlso i + 1 < tokens.Count AndAlso tokens(i + 1).IsSym(".") Then
                 Dim parts = ReadName(tokens, i)
-                sb.Append(QualifiedName(parts, currentDb, databases) & " ")
-            ElseIf t.Kind = TokenKind.Ident OrElse t.IsWord(SqliteOnlyKeywords) Then
+                sb.Append(QualifiedName(parts, currentDb) & " ")
+            ElseIf t.Kind = TokenKind.Ident Then
                 sb.Append("""" & t.Text & """ ")
                 i += 1
             Else
@@ -302,13 +262,13 @@ Public Class Tsql
         Return sb.ToString()
     End Function
 
-    Public Shared Function QualifiedName(ByVal parts As List(Of String), ByVal currentDb As String, ByVal databases As HashSet(Of String)) As String
+    ''' <summary>A name as SQLite reads it: dbo. dropped, another database's table (rightfax..groups) as rightfax."groups".</summary>
+    Public Shared Function QualifiedName(ByVal parts As List(Of String), ByVal currentDb As String) As String
         Dim last As String = parts(parts.Count - 1)
         Dim name As String = If(last = "*", "*", """" & last & """")
         If parts.Count >= 3 Then
             Dim db As String = parts(parts.Count - 3)
             If db = "" OrElse String.Equals(db, currentDb, StringComparison.OrdinalIgnoreCase) Then Return name
-            databases.Add(db.ToLowerInvariant())
             Return db.ToLowerInvariant() & "." & name
         End If
         If parts.Count = 2 AndAlso Not String.Equals(parts(0), "dbo", StringComparison.OrdinalIgnoreCase) Then
@@ -317,19 +277,17 @@ Public Class Tsql
         Return name
     End Function
 
-    ''' <summary>The tables of a statement by alias and by name: alias -> {database or "", table}.</summary>
-    Public Shared Function Aliases(ByVal tokens As List(Of Token), ByVal currentDb As String) As Dictionary(Of String, String())
-        Dim map As New Dictionary(Of String, String())(StringComparer.OrdinalIgnoreCase)
+    ''' <summary>The tables that FROM and JOIN name in a statement, by alias and by name.</summary>
+    Public Shared Function Aliases(ByVal tokens As List(Of Token)) As Dictionary(Of String, String)
+        Dim map As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         For i As Integer = 0 To tokens.Count - 2
-            If Not (tokens(i).IsWord("FROM", "JOIN", "INTO", "UPDATE") OrElse (tokens(i).IsSym(",") AndAlso tokens.Take(i).Any(Function(x) x.IsWord("FROM")))) Then Continue For
+            If Not tokens(i).IsWord("FROM", "JOIN") OrElse Not tokens(i + 1).IsName Then Continue For
             Dim j As Integer = i + 1
-            If Not tokens(j).IsName Then Continue For
             Dim parts = ReadName(tokens, j)
-            Dim db As String = If(parts.Count >= 3 AndAlso parts(parts.Count - 3) <> "" AndAlso Not String.Equals(parts(parts.Count - 3), currentDb, StringComparison.OrdinalIgnoreCase), parts(parts.Count - 3).ToLowerInvariant(), "")
-            Dim entry As String() = {db, parts(parts.Count - 1)}
-            map(parts(parts.Count - 1)) = entry
+            Dim table As String = parts(parts.Count - 1)
+            map(table) = table
             If j < tokens.Count AndAlso tokens(j).IsWord("AS") Then j += 1
-            If j < tokens.Count AndAlso tokens(j).IsName AndAlso Not tokens(j).IsWord(NotAliases) Then map(tokens(j).Text) = entry
+            If j < tokens.Count AndAlso tokens(j).IsName AndAlso Not tokens(j).IsWord(NotAliases) Then map(tokens(j).Text) = table
         Next
         Return map
     End Function
@@ -341,7 +299,7 @@ Public Class Tsql
         If start < 0 Then Return items
         start += 1
         If start < tokens.Count AndAlso tokens(start).IsWord("DISTINCT") Then start += 1
-        If start < tokens.Count AndAlso tokens(start).IsWord("TOP") Then start = If(tokens(start + 1).IsSym("("), Closing(tokens, start + 1) + 1, start + 2)
+        If start < tokens.Count AndAlso tokens(start).IsWord("TOP") Then start = Closing(tokens, start + 1) + 1
         Dim upTo As Integer = start
         Dim depth As Integer = 0
         While upTo < tokens.Count
