@@ -27,7 +27,7 @@ Public Class RatingTests
         Db.Product(8, 5, 45)
         Db.Exec("INSERT INTO rightfax..Users (UserID, UserName) VALUES ('joe', 'Joe')")
         Dim owner As Integer = CInt(Db.Scalar("SELECT MAX(handle) FROM rightfax..Users"))
-        Db.Exec("INSERT INTO rightfax..Documents (OwnerID, Destination, FromPhoneNum, CreationTime, ElapsedSendTime, Status, SendChannel) VALUES (@p0, '082 555 0001', '0215551234', @p1, 100, 16, 3)", owner, Now)
+        Db.Exec("INSERT INTO rightfax..Documents (OwnerID, Destination, FromPhoneNum, CreationTime, ElapsedSendTime, Status, SendChannel) VALUES (@p0, '082 555 0001', '0215551234', '2026-12-10 09:00:00', 100, 16, 3)", owner)
         Dim handle As Integer = CInt(Db.Scalar("SELECT MAX(handle) FROM rightfax..Documents"))
         Dim service As New TestService()
         service.Tick()

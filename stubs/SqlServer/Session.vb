@@ -220,6 +220,7 @@ Public Class Session
         Dim table As String = """" & parts(parts.Count - 1) & """"
         Dim defs As New List(Of String)
         Dim identity As String = Nothing
+        Dim dates As New List(Of String)
         For Each def In Tsql.SplitList(stmt, i + 1, Tsql.Closing(stmt, i))
             Dim typeName As String = def(1).Text
             Dim j As Integer = 2
@@ -231,6 +232,9 @@ Public Class Session
             End If
             Dim sql As String = """" & def(0).Text & """ " & typeName
             If Tsql.SqliteType(typeName) = "TEXT" Then sql &= " COLLATE NOCASE"
+            If Tsql.BaseType(typeName) = "datetime" OrElse Tsql.BaseType(typeName) = "date" Then
+                dates.Add(String.Format("""{0}"" = COALESCE(strftime('%Y-%m-%d %H:%M:%f', ""{0}""), ""{0}"")", def(0).Text))
+            End If
             If def.Exists(Function(t) t.IsWord("IDENTITY")) Then
                 ' The key may stay NULL in the INSERT: the trigger below sets it.
                 sql &= " UNIQUE"
@@ -248,6 +252,11 @@ Public Class Session
             ' IDENTITY: a row inserted without the key takes its rowid, which last_insert_rowid() returns.
             Exec("CREATE TRIGGER ""identity_" & parts(parts.Count - 1) & """ AFTER INSERT ON " & table & " WHEN NEW.""" & identity & """ IS NULL BEGIN UPDATE " & table & " SET """ & identity & """ = NEW.rowid WHERE rowid = NEW.rowid; END")
         End If
+        For Each ev In If(dates.Count = 0, New String() {}, {"INSERT", "UPDATE"})
+            ' A date written as text ('2026-12-10', '2026-12-10T09:00:00') is kept in the form that
+            ' ToSqlite gives a parameter, so that LINQ to SQL's checks of the values it read match.
+            Exec("CREATE TRIGGER ""dates_" & ev & "_" & parts(parts.Count - 1) & """ AFTER " & ev & " ON " & table & " BEGIN UPDATE " & table & " SET " & String.Join(", ", dates) & " WHERE rowid = NEW.rowid; END")
+        Next
         columnTypes.Clear()
     End Sub
 
