@@ -232,7 +232,7 @@ Public Class Session
             End If
             Dim sql As String = """" & def(0).Text & """ " & typeName
             If Tsql.SqliteType(typeName) = "TEXT" Then sql &= " COLLATE NOCASE"
-            If Tsql.BaseType(typeName) = "datetime" OrElse Tsql.BaseType(typeName) = "date" Then
+            If {"datetime", "date"}.Contains(Tsql.BaseType(typeName)) Then
                 dates.Add(String.Format("""{0}"" = COALESCE(strftime('%Y-%m-%d %H:%M:%f', ""{0}""), ""{0}"")", def(0).Text))
             End If
             If def.Exists(Function(t) t.IsWord("IDENTITY")) Then
@@ -252,11 +252,13 @@ Public Class Session
             ' IDENTITY: a row inserted without the key takes its rowid, which last_insert_rowid() returns.
             Exec("CREATE TRIGGER ""identity_" & parts(parts.Count - 1) & """ AFTER INSERT ON " & table & " WHEN NEW.""" & identity & """ IS NULL BEGIN UPDATE " & table & " SET """ & identity & """ = NEW.rowid WHERE rowid = NEW.rowid; END")
         End If
-        For Each ev In If(dates.Count = 0, New String() {}, {"INSERT", "UPDATE"})
+        If dates.Count > 0 Then
             ' A date written as text ('2026-12-10', '2026-12-10T09:00:00') is kept in the form that
             ' ToSqlite gives a parameter, so that LINQ to SQL's checks of the values it read match.
-            Exec("CREATE TRIGGER ""dates_" & ev & "_" & parts(parts.Count - 1) & """ AFTER " & ev & " ON " & table & " BEGIN UPDATE " & table & " SET " & String.Join(", ", dates) & " WHERE rowid = NEW.rowid; END")
-        Next
+            For Each ev In {"INSERT", "UPDATE"}
+                Exec("CREATE TRIGGER ""dates_" & ev & "_" & parts(parts.Count - 1) & """ AFTER " & ev & " ON " & table & " BEGIN UPDATE " & table & " SET " & String.Join(", ", dates) & " WHERE rowid = NEW.rowid; END")
+            Next
+        End If
         columnTypes.Clear()
     End Sub
 
