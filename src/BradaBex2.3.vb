@@ -82,8 +82,8 @@ Partial Public Class BradaBex2
 
                         Try
                             Dim parentCompany As Company = (From q In db.Companies Where q.ID = parentID).First
-                            parentCompany.Credit_Balance = parentCompany.Credit_Balance + ExecCost
                             parentID = CType(parentCompany.ParentID, Long)
+                            parentCompany.Credit_Balance = parentCompany.Credit_Balance + ExecCost
                             flag = 0
                             db.SubmitChanges()
                         Catch ex As Exception
@@ -105,8 +105,8 @@ Partial Public Class BradaBex2
                                     Exit Try
                                 Else
                                     Dim cdCOmp22 As Company = (From q In db.Companies Where q.ID = parentID).First
-                                    cdCOmp22.Credit_Balance = cdCOmp22.Credit_Balance + ExecCost
                                     parentID = CType(cdCOmp22.ParentID, Long)
+                                    cdCOmp22.Credit_Balance = cdCOmp22.Credit_Balance + ExecCost
                                     flag = 0
                                     db.SubmitChanges()
                                 End If

@@ -167,7 +167,7 @@ Public Class ErrorMessage
             Cdb.Errors.InsertOnSubmit(errorEntry)
             Cdb.SubmitChanges()
         Catch ex As Exception
-            Dim logEntry As New ErrorMessage("10", ex.Message, Now)
+            Dim logEntry As New Err("10", ex.Message, Now, 0)
         End Try
     End Sub
 
@@ -327,7 +327,7 @@ Public Class QSEncrypt
             returnValue = textEncoding.GetString(ms.ToArray())
             Return returnValue
         Catch e As Exception
-            Return e.Message
+            Throw
         End Try
 
     End Function
@@ -344,7 +344,7 @@ Public Class QSEncrypt
             cs.FlushFinalBlock()
             Return Convert.ToBase64String(ms.ToArray())
         Catch e As Exception
-            Return e.Message
+            Throw
         End Try
 
     End Function

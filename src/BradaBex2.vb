@@ -77,12 +77,11 @@ Inherits System.ServiceProcess.ServiceBase
         Try
             ' do start-up code here
             GetUsersDataTableByCompanyDates(1, Now, Now)
-
-            ' If the data load throws, this is skipped and no uploads are scheduled.
-            CrankTimer()
         Catch ex As Exception
             Dim errlog As New Errorlog(Now.ToString() & "  onStart Sub Routine Failure " & ex.Message & ex.StackTrace)
         End Try
+        ' The timer is started even if the data load throws, so later passes still run.
+        CrankTimer()
     End Sub
     Protected Overrides Sub OnStop()
         ' If OnStart failed before the timer was created, tCheck is Nothing; the resulting

@@ -46,6 +46,22 @@ Public Class PublicCallsTests
     End Sub
 
     <Fact>
+    Public Sub UpdateCreditCreditsACompanyWithoutParentOnce()
+        Db.Exec("INSERT INTO Company (ID, Name, LevelID, CompanyTypeID, GroupCode, Credit_Balance, ParentID) VALUES (40, 'Detached', 3, 1, 'DETACHED', 0, NULL)")
+        Db.Exec("INSERT INTO Company (ID, Name, LevelID, CompanyTypeID, GroupCode, Credit_Balance, ParentID) VALUES (41, 'Under detached', 3, 1, 'UNDER', 0, 40)")
+        Db.Exec("INSERT INTO UserData (Username, CompanyID, Credit_Balance, Promotions) VALUES ('kim', 41, 0, 0)")
+        Db.Exec("INSERT INTO UserData (Username, CompanyID, Credit_Balance, Promotions) VALUES ('rob', 1, 0, 0)")
+        Db.Exec("INSERT INTO GroupCodeLimit (GroupCode, [Limit], Balance) VALUES ('UNDER', 100, 0)")
+        Db.Exec("INSERT INTO GroupCodeLimit (GroupCode, [Limit], Balance) VALUES ('ROOT', 100, 0)")
+        Dim service As New TestService()
+        service.UpdateCredit(CostedFax("kim", 41, 1.5D))
+        service.UpdateCredit(CostedFax("rob", 1, 2D))
+        Assert.Equal(1.5, Balance("SELECT Credit_Balance FROM Company WHERE ID = @p0", 41))
+        Assert.Equal(1.5, Balance("SELECT Credit_Balance FROM Company WHERE ID = @p0", 40))
+        Assert.Equal(2.0, Balance("SELECT Credit_Balance FROM Company WHERE ID = @p0", 1))
+    End Sub
+
+    <Fact>
     Public Sub UpdateCreditSkipsReceivedFaxesWithoutCost()
         Dim fid As Long = Db.Fax("0215550001", 60, 1, received:=True, user:="sue", companyID:=30)
         Dim service As New TestService()
@@ -74,12 +90,23 @@ Public Class PublicCallsTests
     End Sub
 
     <Fact>
+    Public Sub ErrorMessageReturnsWhenTheDatabaseIsUnreachable()
+        BradaBex.ConSettings.Ccnn = "Data Source=127.0.0.1,1;Initial Catalog=Cube;User ID=test;Password=test;Connect Timeout=1"
+        Dim message As New BradaBex.ErrorMessage("Details", "Message", Now)
+        BradaBex.ConSettings.GetConnectionValues()
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM Error")))
+    End Sub
+
+    <Fact>
     Public Sub QSEncryptRoundTripsTextWithKey()
         Dim crypt As New BradaBex.QSEncrypt()
         Dim secret As String = crypt.Encrypt("Fax server password", "Key12345")
         Assert.NotEqual("Fax server password", secret)
         Assert.Equal("Fax server password", crypt.Decrypt(secret, "Key12345"))
         Assert.Equal(String.Empty, crypt.Decrypt(Nothing, "Key12345"))
+        ' A key shorter than eight bytes is refused, not returned as text.
+        Assert.ThrowsAny(Of Exception)(Function() crypt.Encrypt("Fax server password", "Key"))
+        Assert.ThrowsAny(Of Exception)(Function() crypt.Decrypt(secret, "Key"))
     End Sub
 
     <Fact>
