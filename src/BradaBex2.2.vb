@@ -60,6 +60,9 @@ Partial Public Class BradaBex2
                 If ((CType(newFax.ToNumber, Long).ToString.Length > 9) And Not ((CType(newFax.ToNumber, Long).ToString.Length = 11) And (CType(newFax.ToNumber, Long).ToString.Substring(0, 2) = "27"))) Then
                     IsInternational = True
                     FTp = 16
+                ElseIf newFax.ToNumber.Length = 11 Then
+                    ' "27" without its plus is the country code too, and is removed as "+27" is.
+                    newFax.ToNumber = newFax.ToNumber.Substring(2)
                 End If
                 ' Pages count the coversheet as one more page. A record with pages and zero
                 ' seconds takes this branch even when the number is international, so Ts stays 0
@@ -516,13 +519,14 @@ Partial Public Class BradaBex2
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 60)), 2))
+                                                ' MinsIn counts 30-second blocks, each half a minute.
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 2)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             Else
                                                 Dim newco As New FaxCommission
                                                 newco.FaxID = newFax.FID
                                                 newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 60)), 2))
+                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 2)), 2))
                                                 dc.FaxCommissions.InsertOnSubmit(newco)
                                             End If
                                         End If
@@ -582,7 +586,7 @@ Partial Public Class BradaBex2
                 Dim numbank = CInt((From q In dc.UserDatas Where q.Username = newFax.Username Select q.NumberBank).First)
                 Dim BusPar As Boolean = CType((From q In dc.Companies Where q.ID = newFax.CompanyID Select q.BusinessPartner).First, Boolean)
                 Dim Is087 As Boolean = CType((From q In dc.Companies Where q.ID = newFax.CompanyID Select q.Billable087).First, Boolean)
-                If newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86") And newFax.ToNumber.Length > 7 Then
+                If (newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86")) And newFax.ToNumber.Length > 7 Then
                     newFax.Product = (From q In dc.Products Where q.ID = 1 Select q).First
                 ElseIf (newFax.ToNumber.StartsWith("087") Or newFax.ToNumber.StartsWith("87")) And newFax.ToNumber.Length > 7 And Is087 = False Then
                     newFax.Product = (From q In dc.Products Where q.ID = 11 Select q).First
@@ -799,9 +803,11 @@ Partial Public Class BradaBex2
                     newFax.Cost = newFax.Price
                 ElseIf newFax.Product.ProductTypeID = 8 Then
                     Dim bcount As Integer = 0
-                    ' Characters 5–6 of DateSent.ToString are taken as the month. This holds only
-                    ' where the current culture formats dates year first, as in yyyy/MM/dd.
+                    ' Characters 5–6 of DateSent.ToString are taken as the month, and 0–3 as the
+                    ' year. This holds only where the current culture formats dates year first, as
+                    ' in yyyy/MM/dd.
                     MyMonth = newFax.DateSent.ToString.Substring(5, 2)
+                    MyYear = newFax.DateSent.ToString.Substring(0, 4)
                     Try
                         ' This sums the pages of the company's other received faxes from the 1st
                         ' of the month up to this fax's DateSent, with products 39 to 42. The

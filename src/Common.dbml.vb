@@ -45,7 +45,7 @@ Public Class Status
                 ' saved.
                 Me.SendPropertyChanging()
                 Me._Status = value
-                Me.SendPropertyChanged("Status")
+                Me.SendPropertyChanged("am")
             End If
         End Set
     End Property

@@ -1048,7 +1048,7 @@ Public Class Company
                     Me._ParentID = Nothing
                 End If
 
-                Me.SendPropertyChanged("Company")
+                Me.SendPropertyChanged("an")
             End If
 
         End Set

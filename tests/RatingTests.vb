@@ -105,12 +105,15 @@ Public Class RatingTests
     Public Sub CommissionsFollowLevelAndCommissionType()
         Db.Product(7, 2, 40)
         Db.Product(8, 5, 45, commissionType:=2)
+        Db.Product(10, 7, 20, commissionType:=2)
         For Each level In {1, 2, 3}
             Db.Exec("INSERT INTO ProductLevel (ProductID, LevelID, Commission, SubCommission) VALUES (7, @p0, 10, 5)", level)
             Db.Exec("INSERT INTO ProductLevel (ProductID, LevelID, Commission, SubCommission) VALUES (8, @p0, 1.2, 0.6)", level)
+            Db.Exec("INSERT INTO ProductLevel (ProductID, LevelID, Commission, SubCommission) VALUES (10, @p0, 1.2, 0.6)", level)
         Next
         Dim percentage As Long = Db.Fax("021 555 9999", 61, 1)
         Dim perUnit As Long = Db.Fax("082 555 0001", 90, 1)
+        Dim perBlock As Long = Db.Fax("086 123 4567", 95, 1)
         Dim service As New TestService()
         service.Tick()
         Dim commission = Function(fid As Long, level As Integer) CDec(Db.Scalar("SELECT Commission FROM FaxCommission WHERE FaxID = @p0 AND LevelID = @p1", fid, level))
@@ -121,19 +124,27 @@ Public Class RatingTests
         Assert.Equal(0.9D, commission(perUnit, 1))
         Assert.Equal(1.8D, commission(perUnit, 2))
         Assert.Equal(0D, commission(perUnit, 3))
+        ' 95 s is 4 blocks of 30 s, two minutes at the per-minute amounts.
+        Assert.Equal(1.2D, commission(perBlock, 1))
+        Assert.Equal(2.4D, commission(perBlock, 2))
     End Sub
 
     <Fact>
     Public Sub CompanyTypeTwoPrefixesAndStlGroupCodesChooseTheProduct()
         Db.Product(12, 3, 10)
+        Db.Product(13, 3, 10)
         Db.Product(30, 3, 20)
         Db.Exec("INSERT INTO Stratus_Profax_Rating (Stratus_ID, Profax_ID) VALUES (30, 12)")
         Dim own As Long = Db.Fax("021 555 0001", 30, 1, companyTypeID:=2)
+        Dim mobile As Long = Db.Fax("27 82 123 4567", 30, 1, companyTypeID:=2)
         Dim stratus As Long = Db.Fax("021 555 0001", 30, 1, companyTypeID:=2, groupCode:="Stl01")
         Dim service As New TestService()
         service.Tick()
         Assert.Equal(12, CInt(Db.FaxValue(own, "ProductID")))
         Assert.Equal(0.1D, Db.Money(own, "Price"))
+        ' The country code without its plus is dropped as "+27" is, and the number is a mobile one.
+        Assert.Equal("821234567", Db.FaxValue(mobile, "ToNumber"))
+        Assert.Equal(13, CInt(Db.FaxValue(mobile, "ProductID")))
         Assert.Equal(30, CInt(Db.FaxValue(stratus, "ProductID")))
         Assert.Equal(0.2D, Db.Money(stratus, "Price"))
     End Sub
