@@ -84,8 +84,8 @@ Inherits System.ServiceProcess.ServiceBase
         CrankTimer()
     End Sub
     Protected Overrides Sub OnStop()
-        ' If OnStart failed before the timer was created, tCheck is Nothing; the resulting
-        ' exception is caught and logged.
+        ' If the timer was never created (no start, or CrankTimer failed), tCheck is Nothing;
+        ' the resulting exception is caught and logged.
         Try
             'do stop actions here
             tCheck.Dispose()
