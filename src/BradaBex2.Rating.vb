@@ -20,12 +20,11 @@ Partial Public Class BradaBex2
     ''' end.
     ''' </summary>
     Public Sub RateCall(ByVal fid As Long, ByVal CompanyID As Integer)
-        Dim f2id As Long = fid
         Dim dc As New DBDataContext(Ccnn)
-        Dim FTp As Integer = 0
+        Dim ChosenProductID As Integer = 0
         ' First throws when no record has this FID. This sits outside the Try, so the caller gets
         ' the exception and nothing is marked rated.
-        Dim newFax = (From q In dc.Faxes Where q.FID = f2id Select q).First
+        Dim newFax = (From q In dc.Faxes Where q.FID = fid Select q).First
         ' Money fields are cleared before rating, so a rerun never adds to old values. Revenue is
         ' not cleared here.
         newFax.Price = 0
@@ -33,13 +32,13 @@ Partial Public Class BradaBex2
         newFax.Cost = 0
         'Coming from hardware or 3rd party will always be incoming faxes
         Dim MyMonth, MyYear As String
-        Dim Ts As Decimal
+        Dim InternationalRate As Decimal
         Dim MinsIn As Double
         Dim IsInternational As Boolean
         MyMonth = Date.Now.Month.ToString
         MyYear = Date.Now.Year.ToString
-        Dim Count3 As Integer = 0
-        Dim Ts2 As Double = 0
+        Dim FreePages As Integer = 0
+        Dim PageRate As Double = 0
         Try
             'Clean the ToNumber field
             newFax.Price = 0
@@ -51,66 +50,66 @@ Partial Public Class BradaBex2
                 IsInternational = False
                 If newFax.ToNumber.Contains("+") = True Then
                     IsInternational = True
-                    FTp = 16
+                    ChosenProductID = 16
                 End If
                 Dim rgx As Regex = New Regex("[^0-9a-z]")
                 'strip all none none alpha numeric characters
                 newFax.ToNumber = CType(rgx.Replace(newFax.ToNumber, ""), Long).ToString
                 'IF the number is longer than 9 and does not start
-                If ((CType(newFax.ToNumber, Long).ToString.Length > 9) And Not ((CType(newFax.ToNumber, Long).ToString.Length = 11) And (CType(newFax.ToNumber, Long).ToString.Substring(0, 2) = "27"))) Then
+                If ((newFax.ToNumber.Length > 9) And Not ((newFax.ToNumber.Length = 11) And (newFax.ToNumber.Substring(0, 2) = "27"))) Then
                     IsInternational = True
-                    FTp = 16
+                    ChosenProductID = 16
                 ElseIf newFax.ToNumber.Length = 11 Then
                     ' "27" without its plus is the country code too, and is removed as "+27" is.
                     newFax.ToNumber = newFax.ToNumber.Substring(2)
                 End If
                 ' Pages count the coversheet as one more page. A record with pages and zero
-                ' seconds takes this branch even when the number is international, so Ts stays 0
-                ' for it.
+                ' seconds takes this branch even when the number is international, so
+                ' InternationalRate stays 0 for it.
                 If IIf(newFax.Coversheet, newFax.Pages + 1, newFax.Pages) > 0 And newFax.Seconds = 0 Then
                     'If its ONLY a coversheet
-                    FTp = 18
+                    ChosenProductID = 18
                 ElseIf IsInternational = True Then
                     ' This is a longest-prefix match, tried from 9 digits down to 1. A failed
                     ' lookup makes First throw, and so does a Substring longer than the number.
                     ' Either one drops to the next shorter prefix. For "4420712345678", the
                     ' prefixes tried are "442071234", then "44207123", and so on down to "4".
-                    Dim inta As Object
+                    Dim MatchedInternational As Object
                     Try
                         Dim prefix As String = newFax.ToNumber.Substring(0, 9)
-                        inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                        MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                     Catch
                         Try
                             Dim prefix As String = newFax.ToNumber.Substring(0, 8)
-                            inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                            MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                         Catch
                             Try
                                 Dim prefix As String = newFax.ToNumber.Substring(0, 7)
-                                inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                             Catch
                                 Try
                                     Dim prefix As String = newFax.ToNumber.Substring(0, 6)
-                                    inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                    MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                 Catch
                                     Try
                                         Dim prefix As String = newFax.ToNumber.Substring(0, 5)
-                                        inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                        MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                     Catch
                                         Try
                                             Dim prefix As String = newFax.ToNumber.Substring(0, 4)
-                                            inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                            MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                         Catch
                                             Try
                                                 Dim prefix As String = newFax.ToNumber.Substring(0, 3)
-                                                inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                                MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                             Catch
                                                 Try
                                                     Dim prefix As String = newFax.ToNumber.Substring(0, 2)
-                                                    inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                                    MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                                 Catch
                                                     Try
                                                         Dim prefix As String = newFax.ToNumber.Substring(0, 1)
-                                                        inta = (From q In dc.Internationals Where q.Code = prefix Select q).First
+                                                        MatchedInternational = (From q In dc.Internationals Where q.Code = prefix Select q).First
                                                     Catch
                                                     End Try
                                                 End Try
@@ -122,78 +121,75 @@ Partial Public Class BradaBex2
                         End Try
                     End Try
                     Try
-                        ' inta is Object, so Price is read late-bound. If no prefix matched, inta
-                        ' is Nothing, this read throws, and the rate becomes 0. Ts is kept in
-                        ' hundredths: a Price of 1.25 gives Ts 125.
-                        Ts = inta.Price * 100
+                        ' MatchedInternational is Object, so Price is read late-bound. If no prefix
+                        ' matched, MatchedInternational is Nothing, this read throws, and the rate
+                        ' becomes 0. InternationalRate is kept in hundredths: a Price of 1.25 gives
+                        ' InternationalRate 125.
+                        InternationalRate = MatchedInternational.Price * 100
                     Catch
-                        Ts = 0
+                        InternationalRate = 0
                     End Try
                 ElseIf newFax.CompanyTypeID = 2 Then
                     'SA Prefixes
                     'outbound
                     If newFax.ToNumber.StartsWith("01") Or newFax.ToNumber.StartsWith("02") Or newFax.ToNumber.StartsWith("03") Or newFax.ToNumber.StartsWith("04") Or newFax.ToNumber.StartsWith("05") Or newFax.ToNumber.StartsWith("06") Or newFax.ToNumber.StartsWith("1") Or newFax.ToNumber.StartsWith("2") Or newFax.ToNumber.StartsWith("3") Or newFax.ToNumber.StartsWith("4") Or newFax.ToNumber.StartsWith("5") Or newFax.ToNumber.StartsWith("6") Then
-                        FTp = 12
+                        ChosenProductID = 12
                     ElseIf newFax.ToNumber.StartsWith("087") Or newFax.ToNumber.StartsWith("87") Then
-                        FTp = 4
-                    ElseIf newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86") Or newFax.ToNumber.StartsWith("86") Then
-                        FTp = 15
+                        ChosenProductID = 4
+                    ElseIf newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86") Then
+                        ChosenProductID = 15
                     ElseIf newFax.ToNumber.StartsWith("0800") Or newFax.ToNumber.StartsWith("800") Then
-                        FTp = 20
+                        ChosenProductID = 20
                     ElseIf newFax.ToNumber.StartsWith("07") Or newFax.ToNumber.StartsWith("08") Or newFax.ToNumber.StartsWith("7") Or newFax.ToNumber.StartsWith("8") Then
-                        FTp = 13
+                        ChosenProductID = 13
                     Else
-                        FTp = 38
+                        ChosenProductID = 38
                     End If
                 Else
                     'incoming
                     If newFax.ToNumber.StartsWith("01") Or newFax.ToNumber.StartsWith("02") Or newFax.ToNumber.StartsWith("03") Or newFax.ToNumber.StartsWith("04") Or newFax.ToNumber.StartsWith("05") Or newFax.ToNumber.StartsWith("06") Or newFax.ToNumber.StartsWith("1") Or newFax.ToNumber.StartsWith("2") Or newFax.ToNumber.StartsWith("3") Or newFax.ToNumber.StartsWith("4") Or newFax.ToNumber.StartsWith("5") Or newFax.ToNumber.StartsWith("6") Then
                         'goes to land line
-                        FTp = 7
+                        ChosenProductID = 7
                     ElseIf newFax.ToNumber.StartsWith("087") Or newFax.ToNumber.StartsWith("87") Then
                         'goes to voip
-                        FTp = 9
-                    ElseIf newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86") Or newFax.ToNumber.StartsWith("86") Then
+                        ChosenProductID = 9
+                    ElseIf newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86") Then
                         'goes to 8xxx number
-                        FTp = 10
+                        ChosenProductID = 10
                     ElseIf newFax.ToNumber.StartsWith("0800") Or newFax.ToNumber.StartsWith("800") Then
                         'tollfree product number
-                        FTp = 20
+                        ChosenProductID = 20
                     ElseIf newFax.ToNumber.StartsWith("07") Or newFax.ToNumber.StartsWith("08") Or newFax.ToNumber.StartsWith("7") Or newFax.ToNumber.StartsWith("8") Then
                         'goes to cellular number
-                        FTp = 8
+                        ChosenProductID = 8
                     Else
-                        FTp = 38
+                        ChosenProductID = 38
                     End If
                 End If
                 Try
-                    If newFax.GroupCode.ToLower.ToString.StartsWith("stl") Then
-                        ' A GroupCode starting "stl" in any case swaps FTp for its
+                    If newFax.GroupCode.ToLower.StartsWith("stl") Then
+                        ' A GroupCode starting "stl" in any case swaps ChosenProductID for its
                         ' Stratus_Profax_Ratings mapping. If there is no mapping, or GroupCode is
-                        ' Nothing, the exception is swallowed and FTp is kept as chosen above.
-                        FTp = CType((From q In dc.Stratus_Profax_Ratings Where q.Profax_ID = CType(FTp, Long) Select q.Stratus_ID).First, Integer)
+                        ' Nothing, the exception is swallowed and ChosenProductID is kept as
+                        ' chosen above.
+                        ChosenProductID = CType((From q In dc.Stratus_Profax_Ratings Where q.Profax_ID = ChosenProductID Select q.Stratus_ID).First, Integer)
                     End If
                 Catch ex As Exception
                 End Try
-                If FTp = 0 Then
-                    Try
-                    Catch
-                    End Try
-                End If
                 ' First throws when no Product has this ID. The outer Catch then takes over, and
                 ' the record is saved as rated with Price and Cost still 0.
-                newFax.Product = (From q In dc.Products Where q.ID = FTp Select q).First
+                newFax.Product = (From q In dc.Products Where q.ID = ChosenProductID Select q).First
                 ' Only these five statuses are priced. Every other status is stored under product
                 ' 21 with zero money.
                 If newFax.StatusID = 16 Or newFax.StatusID = 17 Or newFax.StatusID = 21 Or newFax.StatusID = 26 Or newFax.StatusID = 32 Then
-                    If FTp > 0 Then
+                    If ChosenProductID > 0 Then
                         If newFax.Product.ProductTypeID = 1 Then
                             'international 
                             'receives in 30s blocks at subrate
                             MinsIn = Ceiling(CType(newFax.Seconds, Double) / 30)
                             If (MinsIn < 1) Then MinsIn = 1
                             If IsInternational = True Then ' Stratus bill
-                                newFax.Price = Decimal.Round(CType(Ts * MinsIn, Decimal) / 100, 2)
+                                newFax.Price = Decimal.Round(CType(InternationalRate * MinsIn, Decimal) / 100, 2)
                             Else
                                 newFax.Price = Decimal.Round(CType(newFax.Product.Value * MinsIn, Decimal) / 100, 2)
                             End If
@@ -203,13 +199,13 @@ Partial Public Class BradaBex2
                             'billed at cost X 2 in 60 second blocks
                             MinsIn = Ceiling(CType(newFax.Seconds, Double) / 60)
                             If IsInternational = True Then ' Stratus bill
-                                newFax.Price = Decimal.Round(CType(Ts * MinsIn, Decimal) / 100, 2)
+                                newFax.Price = Decimal.Round(CType(InternationalRate * MinsIn, Decimal) / 100, 2)
                             Else
                                 newFax.Price = Decimal.Round(CType(newFax.Product.Value * 2 * MinsIn, Decimal) / 100, 2)
                             End If
                             Try
                                 'Commissions
-                                Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                                Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
 
                                 Dim tmp = CType(newFax.Level.Value, String)
 
@@ -219,52 +215,52 @@ Partial Public Class BradaBex2
                                 ' CommissionTypeID 1 is a percentage of Price; any other type is
                                 ' an amount per unit. A row that cannot be compared or converted
                                 ' is skipped, and the rest still run.
-                                For Each drow As DataRow In uds.Rows
+                                For Each drow As DataRow In LevelRows.Rows
                                     Try
                                         If drow("CommissionTypeID") = 1 Then
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
                                                 ' For example, a Price of 1.60 at Commission 10
                                                 ' gives 0.16.
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         Else
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
                                                 ' Here the unit is MinsIn. For example, 2 minutes at
                                                 ' 0.50 gives 1.00.
-                                                newco.Commission = CDec(Math.Round((MinsIn * drow("Commission")), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * drow("Commission")), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
 
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * drow("SubCommission")), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * drow("SubCommission")), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
 
                                             End If
                                         End If
@@ -282,51 +278,51 @@ Partial Public Class BradaBex2
                             newFax.Price = Decimal.Round(CType(newFax.Product.Value * IIf(newFax.Coversheet, newFax.Pages + 1, newFax.Pages), Decimal) / 100, 2)
                             Try
                                 'Commissions
-                                Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                                Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
 
-                                For Each drow As DataRow In uds.Rows
+                                For Each drow As DataRow In LevelRows.Rows
                                     Try
                                         If drow("CommissionTypeID") = 1 Then
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         Else
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
                                                 ' The amount basis for this per-page product is the
                                                 ' record's Minutes value, not its page count.
-                                                newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -341,7 +337,7 @@ Partial Public Class BradaBex2
                             'callcentre per second
                             MinsIn = CType(newFax.Seconds, Double)
                             If IsInternational = True Then
-                                newFax.Price = Decimal.Round(CType(CType(Ts / 30, Double) * MinsIn, Decimal) / 100, 2)
+                                newFax.Price = Decimal.Round(CType(CType(InternationalRate / 30, Double) * MinsIn, Decimal) / 100, 2)
                             Else
                                 ' Value is per 30 seconds, so it is divided by 30 to get a
                                 ' per-second rate. For example, Value 45 over 100 s gives 150 /
@@ -350,51 +346,51 @@ Partial Public Class BradaBex2
                             End If
                             Try
                                 'Commissions
-                                Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                                Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
 
-                                For Each drow As DataRow In uds.Rows
+                                For Each drow As DataRow In LevelRows.Rows
                                     Try
                                         If drow("CommissionTypeID") = 1 Then
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         Else
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
                                                 ' A per-minute rate is prorated per second. For
                                                 ' example, 90 s at 1.20 gives 1.80.
-                                                newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                newCommission.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -413,55 +409,55 @@ Partial Public Class BradaBex2
                             ' Value 45.
                             If MinsIn < 30 Then MinsIn = 30
                             If IsInternational = True Then
-                                newFax.Price = Decimal.Round(CType(CType(Ts / 30, Double) * MinsIn, Decimal) / 100, 2)
+                                newFax.Price = Decimal.Round(CType(CType(InternationalRate / 30, Double) * MinsIn, Decimal) / 100, 2)
                             Else
                                 newFax.Price = Decimal.Round(CType(newFax.Product.Value / 30 * MinsIn, Decimal) / 100, 2)
                             End If
                             Try
                                 'Commissions
-                                Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                                Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
 
-                                For Each drow As DataRow In uds.Rows
+                                For Each drow As DataRow In LevelRows.Rows
                                     Try
                                         If drow("CommissionTypeID") = 1 Then
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         Else
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 60)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 60)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 60)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 60)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -478,56 +474,56 @@ Partial Public Class BradaBex2
                             ' For example, 20 s is billed as 2 blocks, and 95 s as 4 blocks.
                             If MinsIn < 2 Then MinsIn = 2
                             If IsInternational = True Then ' Stratus bill
-                                newFax.Price = Decimal.Round(CType(Ts * MinsIn, Decimal) / 100, 2)
+                                newFax.Price = Decimal.Round(CType(InternationalRate * MinsIn, Decimal) / 100, 2)
                             Else
                                 newFax.Price = Decimal.Round(CType(newFax.Product.Value * MinsIn, Decimal) / 100, 2)
                             End If
                             Try
                                 'Commissions
-                                Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                                Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
 
-                                For Each drow As DataRow In uds.Rows
+                                For Each drow As DataRow In LevelRows.Rows
                                     Try
                                         If drow("CommissionTypeID") = 1 Then
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         Else
                                             If (drow("Value") > newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = 0
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = 0
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             ElseIf (drow("Value") = newFax.Level.Value) Then
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
                                                 ' MinsIn counts 30-second blocks, each half a minute.
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 2)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * (drow("Commission") / 2)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             Else
-                                                Dim newco As New FaxCommission
-                                                newco.FaxID = newFax.FID
-                                                newco.LevelID = drow("LevelID")
-                                                newco.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 2)), 2))
-                                                dc.FaxCommissions.InsertOnSubmit(newco)
+                                                Dim newCommission As New FaxCommission
+                                                newCommission.FaxID = newFax.FID
+                                                newCommission.LevelID = drow("LevelID")
+                                                newCommission.Commission = CDec(Math.Round((MinsIn * (drow("SubCommission") / 2)), 2))
+                                                dc.FaxCommissions.InsertOnSubmit(newCommission)
                                             End If
                                         End If
                                     Catch ex As Exception
@@ -584,14 +580,14 @@ Partial Public Class BradaBex2
                 ' A missing user or company row makes First throw. The outer Catch then takes
                 ' over, and Price and Cost stay 0.
                 Dim numbank = CInt((From q In dc.UserDatas Where q.Username = newFax.Username Select q.NumberBank).First)
-                Dim BusPar As Boolean = CType((From q In dc.Companies Where q.ID = newFax.CompanyID Select q.BusinessPartner).First, Boolean)
+                Dim IsBusinessPartner As Boolean = CType((From q In dc.Companies Where q.ID = newFax.CompanyID Select q.BusinessPartner).First, Boolean)
                 Dim Is087 As Boolean = CType((From q In dc.Companies Where q.ID = newFax.CompanyID Select q.Billable087).First, Boolean)
                 If (newFax.ToNumber.StartsWith("086") Or newFax.ToNumber.StartsWith("86")) And newFax.ToNumber.Length > 7 Then
                     newFax.Product = (From q In dc.Products Where q.ID = 1 Select q).First
                 ElseIf (newFax.ToNumber.StartsWith("087") Or newFax.ToNumber.StartsWith("87")) And newFax.ToNumber.Length > 7 And Is087 = False Then
                     newFax.Product = (From q In dc.Products Where q.ID = 11 Select q).First
                 ElseIf (newFax.ToNumber.StartsWith("087") Or newFax.ToNumber.StartsWith("87")) And newFax.ToNumber.Length > 7 And Is087 = True Then
-                    If BusPar = True Then
+                    If IsBusinessPartner = True Then
                         newFax.Product = (From q In dc.Products Where q.ID = 44 Select q).First
                     Else
                         newFax.Product = (From q In dc.Products Where q.ID = 43 Select q).First
@@ -600,7 +596,7 @@ Partial Public Class BradaBex2
                     ' Only number banks 3 and 4 pick a product here. Banks up to 2, or above 4,
                     ' leave Product as already stored on the record.
                     If (From q In dc.UserDatas Where (CType(q.NumberBank, Double) > 2) And q.Username = newFax.Username Select q).Count > 0 Then
-                        If BusPar = True Then
+                        If IsBusinessPartner = True Then
                             Select Case numbank
                                 Case 3
                                     newFax.Product = (From q In dc.Products Where q.ID = 42 Select q).First
@@ -626,48 +622,48 @@ Partial Public Class BradaBex2
                     newFax.Revenue = Decimal.Round(CType(newFax.Product.Revenue / 60 * MinsIn, Decimal) / 100, 2)
                     Try
                         'Commissions
-                        Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
-                        For Each drow As DataRow In uds.Rows
+                        Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                        For Each drow As DataRow In LevelRows.Rows
                             Try
                                 If drow("CommissionTypeID") = 1 Then
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 Else
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Seconds * (drow("Commission") / 60)), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Seconds * (drow("SubCommission") / 60)), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 End If
                             Catch ex As Exception
@@ -689,48 +685,48 @@ Partial Public Class BradaBex2
                     newFax.Revenue = Decimal.Round(CType(newFax.Product.Revenue * 2 * MinsIn, Decimal) / 100, 2)
                     Try
                         'Commissions
-                        Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
-                        For Each drow As DataRow In uds.Rows
+                        Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                        For Each drow As DataRow In LevelRows.Rows
                             Try
                                 If drow("CommissionTypeID") = 1 Then
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 Else
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 End If
                             Catch ex As Exception
@@ -749,48 +745,48 @@ Partial Public Class BradaBex2
                     newFax.Revenue = Decimal.Round(CType(newFax.Product.Revenue * IIf(newFax.Coversheet, newFax.Pages + 1, newFax.Pages), Decimal) / 100, 2)
                     Try
                         'Commissions
-                        Dim uds = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
-                        For Each drow As DataRow In uds.Rows
+                        Dim LevelRows = SqlHelper.ExecuteDataset(Ccnn, CommandType.Text, "select l.ID as LevelID, l.Value, p.CommissionTypeID, pl.Commission, pl.SubCommission from ProductLevel pl, Product p, Level l where pl.LevelID = l.ID and pl.ProductID = p.ID and pl.ProductID = @ProductID", New SqlParameter("@ProductID", newFax.Product.ID)).Tables(0)
+                        For Each drow As DataRow In LevelRows.Rows
                             Try
                                 If drow("CommissionTypeID") = 1 Then
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("Commission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round(((newFax.Price * drow("SubCommission")) / 100), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 Else
                                     If (drow("Value") > newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = 0
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = 0
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     ElseIf (drow("Value") = newFax.Level.Value) Then
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("Commission")), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     Else
-                                        Dim newco As New FaxCommission
-                                        newco.FaxID = newFax.FID
-                                        newco.LevelID = drow("LevelID")
-                                        newco.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
-                                        dc.FaxCommissions.InsertOnSubmit(newco)
+                                        Dim newCommission As New FaxCommission
+                                        newCommission.FaxID = newFax.FID
+                                        newCommission.LevelID = drow("LevelID")
+                                        newCommission.Commission = CDec(Math.Round((newFax.Minutes * drow("SubCommission")), 2))
+                                        dc.FaxCommissions.InsertOnSubmit(newCommission)
                                     End If
                                 End If
                             Catch ex As Exception
@@ -802,7 +798,7 @@ Partial Public Class BradaBex2
                     ' Price, and Cost is set to match it.
                     newFax.Cost = newFax.Price
                 ElseIf newFax.Product.ProductTypeID = 8 Then
-                    Dim bcount As Integer = 0
+                    Dim PagesThisMonth As Integer = 0
                     ' Characters 5–6 of DateSent.ToString are taken as the month, and 0–3 as the
                     ' year. This holds only where the current culture formats dates year first, as
                     ' in yyyy/MM/dd.
@@ -812,8 +808,8 @@ Partial Public Class BradaBex2
                         ' This sums the pages of the company's other received faxes from the 1st
                         ' of the month up to this fax's DateSent, with products 39 to 42. The
                         ' current fax is excluded by FID. When nothing matches, the Sum can fail,
-                        ' and bcount falls back to 0.
-                        bcount = CType((From q In dc.Faxes
+                        ' and PagesThisMonth falls back to 0.
+                        PagesThisMonth = CType((From q In dc.Faxes
                                         Where (q.CompanyID = newFax.CompanyID) And
                                         (q.DateSent >= CType(MyYear & "/" & MyMonth & "/01", DateTime) And q.DateSent <= newFax.DateSent) And
                                         q.Received = True And
@@ -821,36 +817,36 @@ Partial Public Class BradaBex2
                                         (q.ProductID >= 39 And q.ProductID <= 42)
                                         Select q.Pages).Sum, Integer)
                     Catch ex As Exception
-                        bcount = 0
+                        PagesThisMonth = 0
                     End Try
-                    Ts2 = (From q In dc.Products Where q.ID = newFax.ProductID Select q.Value).First
+                    PageRate = (From q In dc.Products Where q.ID = newFax.ProductID Select q.Value).First
 
                     Try
                         ' If the company row has no usable MinimumPages, the allowance is 0 and
                         ' every page is charged.
-                        Count3 = (From q In dc.Companies Where q.ID = newFax.CompanyID Select q.MinimumPages).First
+                        FreePages = (From q In dc.Companies Where q.ID = newFax.CompanyID Select q.MinimumPages).First
                     Catch ex As Exception
-                        Count3 = 0
+                        FreePages = 0
                     End Try
                     'First check if we have exceeded the count
-                    If Count3 > (bcount + CType(newFax.Pages, Integer)) Then
+                    If FreePages > (PagesThisMonth + CType(newFax.Pages, Integer)) Then
                         'They've not yet used up all their free pages
                         'We charge them 0
                         newFax.Cost = 0
                         newFax.Price = 0
-                    ElseIf Count3 = (bcount + CType(newFax.Pages, Integer)) Then
+                    ElseIf FreePages = (PagesThisMonth + CType(newFax.Pages, Integer)) Then
                         'This BROKER Will begin charging with its next Fax
                         newFax.Cost = 0
                         newFax.Price = 0
-                    ElseIf Count3 < (bcount + CType(newFax.Pages, Integer)) Then
+                    ElseIf FreePages < (PagesThisMonth + CType(newFax.Pages, Integer)) Then
                         'If the Minimum page count is less 
                         'than their current number of pages
                         'for this month
                         'then charge for every page in this Fax
-                        newFax.Cost = CType(newFax.Pages, Integer) * Ts2
-                        ' Ts2 is multiplied in as stored; no division by 100 is applied on this
-                        ' path. With Ts2 = 0.5 and 6 pages, Cost and Price are 3.00.
-                        newFax.Price = CType(newFax.Pages, Integer) * Ts2
+                        newFax.Cost = CType(newFax.Pages, Integer) * PageRate
+                        ' PageRate is multiplied in as stored; no division by 100 is applied on this
+                        ' path. With PageRate = 0.5 and 6 pages, Cost and Price are 3.00.
+                        newFax.Price = CType(newFax.Pages, Integer) * PageRate
                     End If
                 Else
                     ' Cost is already 0 from the start of this branch, so an unmatched product
