@@ -41,41 +41,41 @@ Partial Public Class BradaBex2
         Dim compID As Long = 0
         Dim userid As String = ""
         Dim ExecCost As Double = 0
-        Dim d As Fax = (From q In db.Faxes Where q.FID = fid).First
+        Dim faxToCredit As Fax = (From q In db.Faxes Where q.FID = fid).First
         ' Only sent faxes, or received faxes with a positive cost, return their cost to the
         ' balances.
-        If d.Received = False OrElse d.Cost > 0 Then
+        If faxToCredit.Received = False OrElse faxToCredit.Cost > 0 Then
             Try
                 Try
-                    userid = d.Username
-                    ExecCost = CDbl(d.Cost)
-                    Dim usersdE As UserData = (From q In db.UserDatas Where q.Username = userid).First
-                    companyID = CType(usersdE.CompanyID, Long)
-                    usersdE.Credit_Balance = CDbl(usersdE.Credit_Balance + ExecCost)
+                    userid = faxToCredit.Username
+                    ExecCost = CDbl(faxToCredit.Cost)
+                    Dim faxUser As UserData = (From q In db.UserDatas Where q.Username = userid).First
+                    companyID = CType(faxUser.CompanyID, Long)
+                    faxUser.Credit_Balance = CDbl(faxUser.Credit_Balance + ExecCost)
                     ' The user's credit is saved on its own, so a later company or group failure
                     ' does not undo it.
                     db.SubmitChanges()
                     Dim ell As New Errorlog("User Credit Updated")
                 Catch ex As Exception
-                    Dim eMessage As New ErrorMessage("User Credit Failure: ", ex.Message.ToString, Now, companyID, userid)
+                    Dim eMessage As New ErrorMessage("User Credit Failure: ", ex.Message, Now, companyID, userid)
 
                 End Try
                 Try
 
                     ' If the user lookup failed, companyID is still 0 and this lookup throws, so
                     ' the company and group steps are skipped and logged as one failure.
-                    Dim cdCOmp As Company = (From q In db.Companies Where q.ID = companyID).First
-                    GroupCode = cdCOmp.GroupCode
+                    Dim faxCompany As Company = (From q In db.Companies Where q.ID = companyID).First
+                    GroupCode = faxCompany.GroupCode
                     ' A null ParentID makes the conversion throw, and the company is then treated
                     ' as its own parent.
                     Try
-                        parentID = CType(cdCOmp.ParentID, Long)
-                        compID = cdCOmp.ID
+                        parentID = CType(faxCompany.ParentID, Long)
+                        compID = faxCompany.ID
                     Catch ex As Exception
-                        parentID = cdCOmp.ID
-                        compID = cdCOmp.ID
+                        parentID = faxCompany.ID
+                        compID = faxCompany.ID
                     End Try
-                    cdCOmp.Credit_Balance = cdCOmp.Credit_Balance + ExecCost
+                    faxCompany.Credit_Balance = faxCompany.Credit_Balance + ExecCost
                     db.SubmitChanges()
                     Dim ell As New Errorlog("Company Credit Updated")
                     If parentID = compID Then
@@ -98,21 +98,21 @@ Partial Public Class BradaBex2
                             ' now the possiblity so many clients, so a while procedure is set
                             Try
                                 If parentID = 1 Then
-                                    Dim cdCOmp33 As Company = (From q In db.Companies Where q.ID = parentID).First
-                                    cdCOmp33.Credit_Balance = cdCOmp33.Credit_Balance + ExecCost
+                                    Dim parentCompany As Company = (From q In db.Companies Where q.ID = parentID).First
+                                    parentCompany.Credit_Balance = parentCompany.Credit_Balance + ExecCost
                                     flag = 1
                                     db.SubmitChanges()
                                     Exit Try
                                 Else
-                                    Dim cdCOmp22 As Company = (From q In db.Companies Where q.ID = parentID).First
-                                    parentID = CType(cdCOmp22.ParentID, Long)
-                                    cdCOmp22.Credit_Balance = cdCOmp22.Credit_Balance + ExecCost
+                                    Dim parentCompany As Company = (From q In db.Companies Where q.ID = parentID).First
+                                    parentID = CType(parentCompany.ParentID, Long)
+                                    parentCompany.Credit_Balance = parentCompany.Credit_Balance + ExecCost
                                     flag = 0
                                     db.SubmitChanges()
                                 End If
                             Catch ex As Exception
-                                Dim cdCOmp2 As Company = (From q In db.Companies Where q.ID = parentID).First
-                                cdCOmp2.Credit_Balance = cdCOmp2.Credit_Balance + ExecCost
+                                Dim parentCompany As Company = (From q In db.Companies Where q.ID = parentID).First
+                                parentCompany.Credit_Balance = parentCompany.Credit_Balance + ExecCost
                                 db.SubmitChanges()
                                 flag = 1
                             End Try
@@ -122,16 +122,15 @@ Partial Public Class BradaBex2
 
                     ' First throws when no limit row exists for the group code, and that is logged
                     ' as a company failure.
-                    Dim grpCode As GroupCodeLimit = (From q In db.GroupCodeLimits Where q.GroupCode = GroupCode).First
-                    grpCode.Balance = grpCode.Balance + ExecCost
+                    Dim groupLimit As GroupCodeLimit = (From q In db.GroupCodeLimits Where q.GroupCode = GroupCode).First
+                    groupLimit.Balance = groupLimit.Balance + ExecCost
                     db.SubmitChanges()
                     Dim er As New Errorlog("Groupcode Credit Updated")
                 Catch ex As Exception
-                    Dim eMessage As New ErrorMessage("Company Credit Failure: ", ex.Message.ToString, Now, companyID, userid)
+                    Dim eMessage As New ErrorMessage("Company Credit Failure: ", ex.Message, Now, companyID, userid)
 
                 End Try
             Catch ex As Exception
-                Dim eee As String = ex.Message.ToString
             End Try
 
         End If
@@ -146,16 +145,15 @@ Partial Public Class BradaBex2
         Dim db As New DBDataContext(ConSettings.Ccnn)
         ' 0 means the commands never time out.
         db.CommandTimeout = 0
-        Dim fList As New List(Of Fax)
         Try
             Try
                 ' Import errors are ignored so that faxes already imported are still rated.
                 SqlHelper.ExecuteNonQuery(ConSettings.Ccnn, CommandType.Text, "Importfaxes")
             Catch ex As Exception
             End Try
-            Dim Fids() As Fax = (From q In db.Faxes Where q.Rated = False Order By q.DateSent).ToArray()
+            Dim unratedFaxes() As Fax = (From q In db.Faxes Where q.Rated = False Order By q.DateSent).ToArray()
             Dim elll As New Errorlog("Fax list loaded")
-            For Each f In Fids
+            For Each f In unratedFaxes
                 Try
                     ' The company's current level is copied onto the fax before rating. A failing
                     ' fax is skipped so the rest still get rated.

@@ -272,7 +272,7 @@ Public Class ConSettings
             ContactSubject = SDB.ContactSubject
 
         Catch ex As Exception
-            EventLog.WriteEntry("BradaBex", "Global Settings Error: " + ex.Message.ToString, EventLogEntryType.Error)
+            EventLog.WriteEntry("BradaBex", "Global Settings Error: " + ex.Message, EventLogEntryType.Error)
         End Try
     End Sub
 
