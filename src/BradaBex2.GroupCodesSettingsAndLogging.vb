@@ -74,19 +74,19 @@ Partial Public Class BradaBex2
     Public Function FaxServer(ServerID As Integer) As RFCOMAPILib.FaxServer
 
         Dim SQLDBcontext As New DBDataContext(ConSettings.Ccnn)
-        Dim FaxServerId As RFCOMAPILib.FaxServer
+        Dim RightfaxServer As RFCOMAPILib.FaxServer
 
         Dim clsid As New Guid("D7CA3941-DA83-4C87-949A-60DF378DD68E")
-        FaxServerId = Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsid))
+        RightfaxServer = Activator.CreateInstance(System.Type.GetTypeFromCLSID(clsid))
         Dim AltServers As AlternateServer() = (From q In SQLDBcontext.AlternateServers Where q.ServerID = ServerID And q.ServerType.IsAlternate = True Select q Order By q.Priority).ToArray
         For Each AltServer In AltServers
             Try
-                FaxServerId.ServerName = AltServer.IPAddress
-                FaxServerId.Protocol = RFCOMAPILib.CommunicationProtocolType.cpTCPIP
-                FaxServerId.AuthorizationUserID = AltServer.Server.Username
-                FaxServerId.AuthorizationUserPassword = AltServer.Server.Password
-                FaxServerId.UseNTAuthentication = RFCOMAPILib.BoolType.False
-                FaxServerId.OpenServer()
+                RightfaxServer.ServerName = AltServer.IPAddress
+                RightfaxServer.Protocol = RFCOMAPILib.CommunicationProtocolType.cpTCPIP
+                RightfaxServer.AuthorizationUserID = AltServer.Server.Username
+                RightfaxServer.AuthorizationUserPassword = AltServer.Server.Password
+                RightfaxServer.UseNTAuthentication = RFCOMAPILib.BoolType.False
+                RightfaxServer.OpenServer()
                 Exit For
             Catch ex As Exception
                 EventLog.WriteEntry("BradaBex Stop", ex.Message, EventLogEntryType.Error)
@@ -94,7 +94,7 @@ Partial Public Class BradaBex2
             End Try
         Next
 
-        Return FaxServerId
+        Return RightfaxServer
 
     End Function
     Public Function GetCompanySettingInfo(ByVal ID As Integer, ByVal sSetting As String) As String
@@ -231,9 +231,9 @@ Public Class ConSettings
     Public Shared Sub GetConnectionValues()
         Ccnn = My.Settings.CubeCnn
 
-        Dim CdbKB As New DBDataContext(Ccnn)
+        Dim Cdb As New DBDataContext(Ccnn)
         Try
-            Dim SDB As Settings_Global = (From q In CdbKB.Settings_Globals Select q).First
+            Dim SDB As Settings_Global = (From q In Cdb.Settings_Globals Select q).First
             ApplicationDBName = SDB.ApplicationDBName
             BaseUrl = SDB.BaseURL
             DefaultId = SDB.DefaultCompanyID
@@ -312,40 +312,29 @@ Public Class QSEncrypt
             Return String.Empty
         End If
 
-        Dim inputByteArray As Byte() = New Byte(stringToDecrypt.Length) {}
-        Dim returnValue As String
+        Dim inputByteArray As Byte()
 
-        Try
-            key = System.Text.Encoding.UTF8.GetBytes(Left(sEncryptionKey, 8))
-            Dim des As New DESCryptoServiceProvider()
-            inputByteArray = Convert.FromBase64String(stringToDecrypt.Replace(" ", "+"))
-            Dim ms As New MemoryStream()
-            Dim cs As New CryptoStream(ms, des.CreateDecryptor(key, IV), CryptoStreamMode.Write)
-            cs.Write(inputByteArray, 0, inputByteArray.Length)
-            cs.FlushFinalBlock()
-            Dim textEncoding As Encoding = Encoding.UTF8
-            returnValue = textEncoding.GetString(ms.ToArray())
-            Return returnValue
-        Catch e As Exception
-            Throw
-        End Try
+        key = System.Text.Encoding.UTF8.GetBytes(Left(sEncryptionKey, 8))
+        Dim des As New DESCryptoServiceProvider()
+        inputByteArray = Convert.FromBase64String(stringToDecrypt.Replace(" ", "+"))
+        Dim ms As New MemoryStream()
+        Dim cs As New CryptoStream(ms, des.CreateDecryptor(key, IV), CryptoStreamMode.Write)
+        cs.Write(inputByteArray, 0, inputByteArray.Length)
+        cs.FlushFinalBlock()
+        Return Encoding.UTF8.GetString(ms.ToArray())
 
     End Function
 
     Public Function Encrypt(ByVal stringToEncrypt As String, ByVal SEncryptionKey As String) As String
-        Try
-            key = System.Text.Encoding.UTF8.GetBytes(Left(SEncryptionKey, 8))
-            Dim des As New DESCryptoServiceProvider()
-            Dim inputByteArray() As Byte
-            inputByteArray = Encoding.UTF8.GetBytes(stringToEncrypt)
-            Dim ms As New MemoryStream()
-            Dim cs As New CryptoStream(ms, des.CreateEncryptor(key, IV), CryptoStreamMode.Write)
-            cs.Write(inputByteArray, 0, inputByteArray.Length)
-            cs.FlushFinalBlock()
-            Return Convert.ToBase64String(ms.ToArray())
-        Catch e As Exception
-            Throw
-        End Try
+        key = System.Text.Encoding.UTF8.GetBytes(Left(SEncryptionKey, 8))
+        Dim des As New DESCryptoServiceProvider()
+        Dim inputByteArray() As Byte
+        inputByteArray = Encoding.UTF8.GetBytes(stringToEncrypt)
+        Dim ms As New MemoryStream()
+        Dim cs As New CryptoStream(ms, des.CreateEncryptor(key, IV), CryptoStreamMode.Write)
+        cs.Write(inputByteArray, 0, inputByteArray.Length)
+        cs.FlushFinalBlock()
+        Return Convert.ToBase64String(ms.ToArray())
 
     End Function
 
