@@ -1,4 +1,4 @@
--- The Cube database of BradaBex2: a table for each entity class that the service's jobs reach,
+-- The Cube database of BradaBex2: a table for each entity class that the service reads or writes,
 -- named and typed as their Table and Column attributes map them, the procedures Importfaxes and
 -- GetSetting, and the default Settings_Global row. Run it in the Cube database.
 
